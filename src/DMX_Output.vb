@@ -37,7 +37,7 @@ Public Class DMX_Output
         ' dynamic_grid places each cell after the one before it, so cell 1 anchors the whole grid.
         dmxdsp(1).Left = 0
         Me.Width = 330
-        Me.Width = ((1 + GUI_Output_chanwidth) * dmxdsp(1).Width) + 2
+        Me.Width = ((1 + PRINOREN.GUI_Output_chanwidth) * dmxdsp(1).Width) + 2
         ' Setting Width raises Resize, so layout waits until every cell exists.
         ready = True
         dynamic_grid()
@@ -48,10 +48,10 @@ Public Class DMX_Output
         Dim bgv As Byte
         For o = 0 To 31
             For i = 1 To 16
-                bgv = 255 - DMX_Output_Levels(i + (16 * o))
+                bgv = 255 - PRINOREN.DMX_Output_Levels(i + (16 * o))
                 ' Channels up to Get_ActiveCount() shade toward red and later ones toward blue;
                 ' level 0 is white in both.
-                If Get_ActiveCount() + 1 > i + (16 * o) Then
+                If PRINOREN.Get_ActiveCount() + 1 > i + (16 * o) Then
                     dmxdsp(i + (16 * o)).BackColor = Color.FromArgb(255, bgv, bgv)
                 Else
                     dmxdsp(i + (16 * o)).BackColor = Color.FromArgb(bgv, bgv, 255)

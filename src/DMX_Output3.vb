@@ -36,7 +36,7 @@ Public Class DMX_Output3
                     .BackColor = Color.FromArgb(200, 200, 200)
                     .Location = New Point((16 * i) - 16, (16 * o))
                     .Size = New Size(16, 16)
-                    .Text = CStr(DMX_Output_Levels(i + (16 * o)))
+                    .Text = CStr(PRINOREN.DMX_Output_Levels(i + (16 * o)))
                     .Font = New Font("Arial Narrow", 6.0!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
                 End With
                 Me.Controls.Add(dmxdsp(i + (16 * o)))
@@ -46,7 +46,7 @@ Public Class DMX_Output3
         dmxdsp(1).Left = 0
         Me.Width = 522
         ' With 16-pixel labels, a GUI_Output_chanwidth of 16 gives 17 * 16 + 2 = 274.
-        Me.Width = ((1 + GUI_Output_chanwidth) * dmxdsp(1).Width) + 2
+        Me.Width = ((1 + PRINOREN.GUI_Output_chanwidth) * dmxdsp(1).Width) + 2
         ' Setting Width raises Resize, so layout waits until every label exists.
         ready = True
         dynamic_grid()
@@ -57,17 +57,17 @@ Public Class DMX_Output3
         Dim bgv As Byte
         For o = 0 To 31
             For i = 1 To 16
-                bgv = 255 - DMX_Output_Levels(i + (16 * o))
+                bgv = 255 - PRINOREN.DMX_Output_Levels(i + (16 * o))
                 ' bgv is 255 only at level 0, which shows white with its number.
                 If bgv = 255 Then
                     dmxdsp(i + (16 * o)).BackColor = Color.FromArgb(255, 255, 255)
-                    dmxdsp(i + (16 * o)).Text = DMX_Output_Levels(i + (16 * o))
-                ElseIf Get_ActiveCount() > i + (16 * o) Then
+                    dmxdsp(i + (16 * o)).Text = PRINOREN.DMX_Output_Levels(i + (16 * o))
+                ElseIf PRINOREN.Get_ActiveCount() > i + (16 * o) Then
                     dmxdsp(i + (16 * o)).BackColor = Color.FromArgb(255, bgv, bgv)
-                    dmxdsp(i + (16 * o)).Text = DMX_Output_Levels(i + (16 * o))
+                    dmxdsp(i + (16 * o)).Text = PRINOREN.DMX_Output_Levels(i + (16 * o))
                 Else
                     dmxdsp(i + (16 * o)).BackColor = Color.FromArgb(bgv, bgv, 255)
-                    dmxdsp(i + (16 * o)).Text = DMX_Output_Levels(i + (16 * o))
+                    dmxdsp(i + (16 * o)).Text = PRINOREN.DMX_Output_Levels(i + (16 * o))
                 End If
             Next
         Next

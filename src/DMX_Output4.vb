@@ -39,7 +39,7 @@ Public Class DMX_Output4
                     .BackColor = Color.FromArgb(200, 200, 200)
                     .Location = New Point((16 * i) - 16, (16 * o * 2) + 16)
                     .Size = New Size(16, 16)
-                    .Text = CStr(DMX_Output_Levels(i + (16 * o)))
+                    .Text = CStr(PRINOREN.DMX_Output_Levels(i + (16 * o)))
                     .Font = New Font("Arial Narrow", 6.0!, FontStyle.Regular, GraphicsUnit.Point, CType(0, Byte))
                 End With
                 Me.Controls.Add(dmxdsp(i + (16 * o)))
@@ -62,7 +62,7 @@ Public Class DMX_Output4
         ' Cell 272 ends row 17 at top 528, so height 576 shows about 17 row pairs and AutoScroll
         ' reaches the rest.
         Me.Size = New Size(dmxdsp(512).Left + dmxdsp(512).Width + 16 + 8, dmxdsp(272).Top + dmxdsp(272).Height + 32)
-        Me.Width = ((1 + GUI_Output_chanwidth) * dmxdsp(1).Width) + 2
+        Me.Width = ((1 + PRINOREN.GUI_Output_chanwidth) * dmxdsp(1).Width) + 2
         ready = True
         dynamic_grid2()
         ' ready is True only for this call, so later resizes never rearrange the grid.
@@ -77,11 +77,11 @@ Public Class DMX_Output4
         For o = 0 To 31
             For i = 1 To 16
                 ' Cell k shows the level of DMX_CHAN_PATCH(k), always shaded toward red.
-                bgv = 255 - DMX_Output_Levels(DMX_CHAN_PATCH(i + (16 * o)))
+                bgv = 255 - PRINOREN.DMX_Output_Levels(PRINOREN.DMX_CHAN_PATCH(i + (16 * o)))
                 dmxdsp(i + (16 * o)).BackColor = Color.FromArgb(255, bgv, bgv)
                 ' Level 128 gives 50.196..., and the text before "." keeps 50; a culture that
                 ' writes a comma keeps the whole string.
-                bgvt = DMX_Output_Levels(DMX_CHAN_PATCH(i + (16 * o))) / 255 * 100
+                bgvt = PRINOREN.DMX_Output_Levels(PRINOREN.DMX_CHAN_PATCH(i + (16 * o))) / 255 * 100
                 dmxdsp(i + (16 * o)).Text = bgvt.Split(".")(0)
 
             Next

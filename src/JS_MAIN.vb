@@ -289,7 +289,7 @@ Public Class JS_MAIN
                 FRM_Errors_started = True
             End If
             If LoggedErrors.Count > 0 Then
-                Log_Error("Found Startup Error")
+                Log_Error("Found Startup Error", "JS_MAIN", "T1_TCK")
             End If
 
         Catch hg As Exception

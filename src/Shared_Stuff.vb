@@ -248,7 +248,7 @@ ErrHandler:
             If Not System.IO.Directory.Exists(SHOWFOLDER) Then
                 Return False
             End If
-            If System.IO.File.Exists(SHOWFOLDER & "\" & filename) Then
+            If System.IO.File.Exists(System.IO.Path.Combine(SHOWFOLDER, filename)) Then
                 Return True
             End If
             Return False
@@ -349,7 +349,7 @@ ErrHandler:
             If Not System.IO.Directory.Exists(SHOWFOLDER) Then
                 Return False
             End If
-            Return System.IO.File.Exists(SHOWFOLDER & "\" & filename)
+            Return System.IO.File.Exists(System.IO.Path.Combine(SHOWFOLDER, filename))
         Catch ex As Exception
             Dim y As String = ex.Message
             Log_Error(y, "_Shared", "Check_file_exists_JS")
