@@ -86,7 +86,7 @@ Public Class JS_Settings
 
   localsettings.RS232_device2.Port = Comm_in_port_1
 
-  localsettings.Set_ActiveCount(DMX_max_active_chan - 1)
+  localsettings.Set_ActiveCount(DMX_max_active_chan + 1)
 
   localsettings.Set_SoftPatch(return_softpatch)
 
