@@ -1,11 +1,12 @@
 ''' <summary>
-''' The error log window. It lists every entry of LoggedErrors, one a line. Log_Error creates it
-''' once and reuses it, so closing only hides it.
+''' The error log window. It lists every entry of LoggedErrors, one a line, adding those logged
+''' since it last showed. Log_Error creates it once and reuses it, so closing only hides it.
 ''' </summary>
 Public Class frm_Error
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents txt_errors As New TextBox
+    Private entries_shown As Integer
 
     Public Sub New()
         MyBase.New()
@@ -27,7 +28,15 @@ Public Class frm_Error
             FRM_MAIN.BeginInvoke(New MethodInvoker(AddressOf Show))
             Exit Sub
         End If
-        txt_errors.Lines = Array.ConvertAll(LoggedErrors.ToArray(), Function(entry) CStr(entry))
+        Dim entries() As Object = LoggedErrors.ToArray()
+        If entries.Length < entries_shown Then
+            txt_errors.Clear()
+            entries_shown = 0
+        End If
+        For i As Integer = entries_shown To entries.Length - 1
+            txt_errors.AppendText(entries(i) & vbCrLf)
+        Next
+        entries_shown = entries.Length
         MyBase.Show()
         Me.Activate()
     End Sub
