@@ -1,3 +1,4 @@
+<Collection("Program")>
 Public Class DevicesTests
     <Fact> Public Sub TX_DMX_frame_reaches_the_far_end_byte_for_byte()
         TestProgram.NewShow()

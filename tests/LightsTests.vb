@@ -1,3 +1,4 @@
+<Collection("Program")>
 Public Class LightsTests
     <Fact> Public Sub Lights_File_loads_good_lines_and_reports_an_unknown_one()
         Dim file As New Lights_File

@@ -4,6 +4,7 @@ Imports System.IO
 ''' Jobs of the main window: start, auto-connect, blackout and device buttons, exit, error log,
 ''' stuck flash, About and the tray menu.
 ''' </summary>
+<Collection("Program")>
 Public Class MainWindowTests
     <Fact> Public Sub Start_loads_lights_txt_of_the_show_folder()
         Dim show As String = TestProgram.NewShow()
@@ -13,16 +14,21 @@ Public Class MainWindowTests
         Assert.Equal("Led", PRINOREN.MY_Lights.lights(1).name)
         Assert.Equal(Color.DeepSkyBlue, PRINOREN.Chan_Color_Group(9))
         Assert.Equal(Color.LightGray, PRINOREN.Chan_Color_Group(10))
-        Assert.Empty(LoggedErrors)
+        Assert.Empty(TestProgram.NewErrors())
     End Sub
 
     <Fact> Public Sub Autoload_file_loads_the_show_and_opens_settings_and_output_1()
         Dim show As String = TestProgram.NewShow()
-        File.WriteAllText(Path.Combine(show, "settings.txt"), "SETACTIVE$99;")
+        File.WriteAllText(Path.Combine(show, "settings.txt"), "SETCOMMOUT$7;SETCOMMIN$8;SETACTIVE$99;")
         File.WriteAllText(Path.Combine(show, "js_autoload.YES"), "")
         FRM_DMX_OUTPUT = Nothing
-        TestProgram.OnUi(Sub() TestProgram.CallPrivate(FRM_MAIN, "Timer1_Tick", FRM_MAIN, EventArgs.Empty))
+        ' The start runs again: its listener takes the place of the first.
+        TestProgram.OnUi(Sub()
+                             FRM_Network.Stop_UpdListener()
+                             TestProgram.CallPrivate(FRM_MAIN, "Timer1_Tick", FRM_MAIN, EventArgs.Empty)
+                         End Sub)
         TestProgram.WaitFor(Function() PRINOREN.Get_ActiveCount() = 100)
+        Assert.Equal(8, PRINOREN.RS232_device2.Port)
         TestProgram.OnUi(Sub()
                              Assert.True(FRM_USB_STUFF.Visible)
                              Assert.True(FRM_DMX_OUTPUT.Visible)
@@ -77,14 +83,14 @@ Public Class MainWindowTests
         TestProgram.OnUi(Sub()
                              FRM_MAIN.MenuItem32.PerformClick()
                              Assert.True(FRM_Errors.Visible)
-                             Assert.Equal("<T.One>first", FRM_Errors.txt_errors.Lines(0))
+                             Assert.EndsWith("<T.One>first" & vbCrLf, FRM_Errors.txt_errors.Text)
                              FRM_Errors.Close()
                              Assert.False(FRM_Errors.Visible)
                          End Sub)
         ' Logged from a worker thread, as the show load and the listeners do.
         Log_Error("second", "T", "Two")
         TestProgram.WaitFor(Function() FRM_Errors.Visible)
-        TestProgram.OnUi(Sub() Assert.Equal({"<T.One>first", "<T.Two>second", ""}, FRM_Errors.txt_errors.Lines))
+        TestProgram.OnUi(Sub() Assert.EndsWith("<T.One>first" & vbCrLf & "<T.Two>second" & vbCrLf, FRM_Errors.txt_errors.Text))
         TestProgram.OnUi(Sub() FRM_Errors.Close())
     End Sub
 

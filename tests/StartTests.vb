@@ -1,3 +1,4 @@
+<Collection("Program")>
 Public Class StartTests
     <Fact> Public Sub Start_opens_main_window_faders_and_network()
         TestProgram.Start()
@@ -11,7 +12,7 @@ Public Class StartTests
         Assert.Equal("UDP Listen started 11000", network)
         Assert.True(System.IO.File.Exists("exe_version.txt"))
         Assert.Equal("Startup_Project$Sample1;", System.IO.File.ReadAllText("js_startup.txt"))
-        Assert.Empty(LoggedErrors)
+        Assert.Equal(0, TestProgram.StartErrors)
     End Sub
 
     <Fact> Public Sub MsgBox_is_answered()

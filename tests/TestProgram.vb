@@ -4,17 +4,28 @@ Imports System.Threading
 ''' <summary>
 ''' Starts the program once, as a user does (Shared_Stuff.main with -noupdate), and runs test
 ''' bodies on its main window's thread. Message boxes are answered by a timer on that thread and
-''' their texts kept in Said.
+''' their texts kept in Said; input boxes get Typed.
 ''' </summary>
 Public Module TestProgram
     Public Said As New List(Of String)
     Public Answer As DialogResult = DialogResult.Yes
+    Public Typed As String = ""
     Private dismisser As System.Windows.Forms.Timer
+    Private errorsBefore As Integer
+    Public StartErrors As Integer
+
+    ''' <summary>
+    ''' The entries of LoggedErrors logged since NewShow.
+    ''' </summary>
+    Public Function NewErrors() As String()
+        Return LoggedErrors.ToArray().Skip(errorsBefore).Select(Function(entry) CStr(entry)).ToArray()
+    End Function
 
     Public Sub Start()
         If FRM_MAIN IsNot Nothing Then Exit Sub
         Shared_Stuff.main(New String() {"-noupdate"})
         WaitFor(Function() FRM_Network IsNot Nothing AndAlso FRM_Network.IsHandleCreated AndAlso FRM_MAIN.IsHandleCreated)
+        StartErrors = LoggedErrors.Count
         OnUi(Sub()
                  dismisser = New System.Windows.Forms.Timer With {.Interval = 20}
                  AddHandler dismisser.Tick, AddressOf Dismiss
@@ -22,11 +33,32 @@ Public Module TestProgram
              End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Ends the program after the last test, so the runner's process can exit: its listeners
+    ''' stop and its windows close, the main window's exit handler taken off, as it ends the process.
+    ''' </summary>
+    Public Sub Shut()
+        If FRM_MAIN Is Nothing Then Exit Sub
+        FRM_MAIN.Invoke(New MethodInvoker(Sub()
+                                              FRM_Network.Stop_UpdListener()
+                                              Stop_UpdListenerARTNET()
+                                              GetType(Form).GetEvent("Closing").RemoveEventHandler(FRM_MAIN, [Delegate].CreateDelegate(GetType(System.ComponentModel.CancelEventHandler), FRM_MAIN, "JS_MAIN_Closing"))
+                                              For Each window As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+                                                  window.Close()
+                                              Next
+                                          End Sub))
+    End Sub
+
     Private Sub Dismiss(ByVal sender As Object, ByVal e As EventArgs)
         For Each f As Form In Application.OpenForms
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Said.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f)))
                 f.DialogResult = Answer
+                Exit For
+            ElseIf f.Modal AndAlso f.Text = "Input" Then
+                ' The runtime's InputBox: type the answer and press OK.
+                f.Controls.OfType(Of TextBox)().First().Text = Typed
+                f.Controls.OfType(Of Button)().First(Function(b) b.Text = "OK").PerformClick()
                 Exit For
             End If
         Next
@@ -64,7 +96,7 @@ Public Module TestProgram
         System.IO.Directory.CreateDirectory(SHOWFOLDER)
         Shared_Stuff.PRINOREN = New DMX_Data
         Said.Clear()
-        LoggedErrors.Clear()
+        errorsBefore = LoggedErrors.Count
         Answer = DialogResult.Yes
         Return SHOWFOLDER
     End Function
@@ -127,5 +159,20 @@ Public Class SerialPair
         For Each link As String In links
             System.IO.File.Delete(link)
         Next
+    End Sub
+End Class
+
+''' <summary>
+''' Every test class is in this collection, so the program is shut once after the last test.
+''' </summary>
+<CollectionDefinition("Program")>
+Public Class ProgramCollection
+    Implements ICollectionFixture(Of ProgramShutdown)
+End Class
+
+Public Class ProgramShutdown
+    Implements IDisposable
+    Public Sub Dispose() Implements IDisposable.Dispose
+        TestProgram.Shut()
     End Sub
 End Class

@@ -1,3 +1,4 @@
+<Collection("Program")>
 Public Class TrackerTests
     <Fact> Public Sub Usage_report_shows_a_newer_release_and_the_stand_in_logs_it()
         TestProgram.Start()
@@ -18,7 +19,7 @@ Public Class TrackerTests
                 TestProgram.WaitFor(Function() log.ToString().Contains("listening"))
                 Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & port)
                 System.Net.WebRequest.DefaultWebProxy = System.Net.WebRequest.GetSystemWebProxy()
-                Shared_Stuff.report_usage()
+                TestProgram.OnUi(AddressOf Shared_Stuff.report_usage)
                 Dim label As String = ""
                 TestProgram.OnUi(Sub() label = FRM_MAIN.Lbl_upgrade.Text)
                 Assert.Equal("Newer version available", label)
