@@ -34,3 +34,75 @@ Public Class DevicesTests
         End Using
     End Sub
 End Class
+
+''' <summary>
+''' Devices &amp; Settings, the Winamp / DMC-1 window and the Show Player.
+''' </summary>
+<Collection("Program")>
+Public Class DeviceWindowTests
+    <Fact> Public Sub Devices_and_Settings_opens_the_port_and_sends_every_change()
+        TestProgram.NewShow()
+        PRINOREN.Set_ActiveCount(3)
+        Using pair As New SerialPair(7)
+            TestProgram.OnUi(Sub()
+                                 FRM_MAIN.MenuItem15.PerformClick()
+                                 FRM_USB_STUFF.usb_com_port.Value = 7
+                                 FRM_USB_STUFF.cmd_usb_connect.PerformClick()
+                             End Sub)
+            Try
+                Assert.True(PRINOREN.GET_DMX_autosend())
+                Assert.Equal(New Byte() {126, 6, 3, 0, 0, 0, 0, 231}, pair.Receive(8))
+                PRINOREN.Setlevel_ChannelSoft(1, 2, 44)
+                Assert.Equal(New Byte() {126, 6, 3, 0, 0, 0, 44, 231}, pair.Receive(8))
+            Finally
+                TestProgram.OnUi(Sub()
+                                     FRM_USB_STUFF.cmd_usb_end.PerformClick()
+                                     FRM_USB_STUFF.Close()
+                                 End Sub)
+            End Try
+        End Using
+        Assert.False(PRINOREN.RS232_device1.IsOpen)
+    End Sub
+
+    <Fact> Public Sub DMC1_console_gets_its_start_bytes_and_its_keys_drive_the_toggles()
+        TestProgram.NewShow()
+        Using pair As New SerialPair(9)
+            Dim music As frm_music = Nothing
+            TestProgram.OnUi(Sub()
+                                 FRM_MAIN.MenuItem26.PerformClick()
+                                 music = FRM_MUSIC1
+                                 music.dmc1comport.Value = 9
+                                 music.Button2.PerformClick()
+                             End Sub)
+            Try
+                Assert.Equal(New Byte() {255, 15, 15}, pair.Receive(3))
+                pair.Send(New Byte() {144, 82, 64, 127})
+                TestProgram.WaitFor(Function() music.JS_DMC1.leftmatch)
+            Finally
+                TestProgram.OnUi(Sub() music.Close())
+            End Try
+        End Using
+    End Sub
+
+    <Fact> Public Sub Show_Player_adds_a_cue_captures_scene_A_loads_it_into_B_and_saves_the_list()
+        Dim show As String = TestProgram.NewShow()
+        PRINOREN.Setlevel_ChannelDMX(1, 3, 150)
+        TestProgram.OnUi(Sub()
+                             FRM_MAIN.MenuItem28.PerformClick()
+                             Dim player As Show_Player = FRM_SHOWplayer
+                             player.Cmd_Edit.PerformClick()
+                             player.Button1.PerformClick()
+                             player.cueid.Value = 7
+                             player.cuedesc.Text = "Open"
+                             player.cmd_capA.PerformClick()
+                             player.Button3.PerformClick()
+                             player.Tree_Cues.SelectedNode = player.Tree_Cues.Nodes(player.Tree_Cues.Nodes.Count - 1)
+                             player.LoadtoB.PerformClick()
+                             player.cmd_save.PerformClick()
+                             Assert.Equal("00:01:02:003", player.Ticks2Time(New Date(2001, 1, 1, 0, 1, 2, 3)))
+                             player.Close()
+                         End Sub)
+        Assert.Equal(150, PRINOREN.Scene_Levels(2, 3))
+        Assert.Equal({"7|00:00|Open|c7.txt"}, System.IO.File.ReadAllLines(System.IO.Path.Combine(show, "Show_Playlist.txt")))
+    End Sub
+End Class
