@@ -13,6 +13,7 @@ Public Module TestProgram
     Private dismisser As System.Windows.Forms.Timer
     Private errorsBefore As Integer
     Public StartErrors As Integer
+    Public StartNetwork As String
 
     ''' <summary>
     ''' The entries of LoggedErrors logged since NewShow.
@@ -26,6 +27,7 @@ Public Module TestProgram
         Shared_Stuff.main(New String() {"-noupdate"})
         WaitFor(Function() FRM_Network IsNot Nothing AndAlso FRM_Network.IsHandleCreated AndAlso FRM_MAIN.IsHandleCreated)
         StartErrors = LoggedErrors.Count
+        OnUi(Sub() StartNetwork = FRM_Network.TextBox1.Text)
         OnUi(Sub()
                  dismisser = New System.Windows.Forms.Timer With {.Interval = 20}
                  AddHandler dismisser.Tick, AddressOf Dismiss
