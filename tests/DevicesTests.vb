@@ -84,7 +84,7 @@ Public Class DeviceWindowTests
         End Using
     End Sub
 
-    <Fact> Public Sub Show_Player_adds_a_cue_captures_scene_A_loads_it_into_B_and_saves_the_list()
+    <Fact> Public Sub Show_Player_adds_a_cue_captures_scene_A_loads_it_into_B_and_saves_and_loads_the_list()
         Dim show As String = TestProgram.NewShow()
         PRINOREN.Setlevel_ChannelDMX(1, 3, 150)
         TestProgram.OnUi(Sub()
@@ -99,6 +99,8 @@ Public Class DeviceWindowTests
                              player.Tree_Cues.SelectedNode = player.Tree_Cues.Nodes(player.Tree_Cues.Nodes.Count - 1)
                              player.LoadtoB.PerformClick()
                              player.cmd_save.PerformClick()
+                             player.Button17.PerformClick()
+                             Assert.Equal("7|00:00|Open|c7.txt", player.Tree_Cues.Nodes(player.Tree_Cues.Nodes.Count - 1).Text)
                              Assert.Equal("00:01:02:003", player.Ticks2Time(New Date(2001, 1, 1, 0, 1, 2, 3)))
                              player.Close()
                          End Sub)
