@@ -436,8 +436,8 @@ L0:
     ''' <summary>
     ''' Blackout wins over everything, flash included, because it returns before any mixing.
     ''' Otherwise each channel takes the highest level of scenes 1 to 4 after their masters and the
-    ''' grand master; scene 0 is never read here. The crossfade pair is mixed instead and its result
-    ''' is assigned, not compared.
+    ''' grand master; scene 0 is never read here. The crossfade pair is mixed instead, and its result
+    ''' also counts only where it is higher.
     ''' </summary>
     Public Sub output_calc()
 
@@ -467,7 +467,7 @@ L0:
                         i2 = CByte(Scene_Levels(DMX_Crossfader_Effect(1), i) * (DMX_Crossfader_Effect(0) / 255))
                         i2 = CByte(i2 + Scene_Levels(DMX_Crossfader_Effect(2), i) * (1 - DMX_Crossfader_Effect(0) / 255))
                         i2 = CByte(i2 * (GrandMaster_Level(1) / 255))   'ADD IN GrandMaster Fader
-                        DMX_Output_Levels(i) = i2
+                        If DMX_Output_Levels(i) < i2 Then DMX_Output_Levels(i) = i2
                     Else
 
                         If (Scene_Level_Master(j) > 0 And Scene_Levels(j, i) > 0) Then

@@ -22,9 +22,11 @@ Public Class DMX_TEST
         test_address.Minimum = 1
         test_address.Maximum = 512
         test_address.Location = New Point(110, 8)
+        test_address.Width = 80
         test_level.Minimum = 0
         test_level.Maximum = 255
         test_level.Location = New Point(110, 38)
+        test_level.Width = 80
         Me.Controls.AddRange(New Control() {lbl_address, test_address, lbl_level, test_level})
     End Sub
 

@@ -211,7 +211,7 @@ Public Class JS_Settings
 
   Dim processtochan As Integer
   MYTEXT = ""
-  ' Written first so that on load every patch entry becomes 513 before the chosen levels are read.
+  ' Written first so that on load every cue value becomes 513, which leaves its channel unchanged, before the chosen levels are read.
   MYTEXT &= "MAPALLCHAN"
   MYTEXT &= Parse_Command_Seperator
   MYTEXT &= "513"

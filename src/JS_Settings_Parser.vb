@@ -181,7 +181,7 @@ Public Class JS_Settings_Parser
   ' Same 0 to 513 range as a single MAPCHAN line.
   If temp > 513 Or temp < 0 Then Throw er1
   For p = 1 To 512
-   ParsedData.DMX_CHAN_PATCH(p) = temp
+   ParsedData.dmxcue(p) = temp
   Next
  End Sub
 

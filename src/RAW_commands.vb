@@ -53,10 +53,12 @@ Public Class RAW_commands
         Dim count As Short
         If RadioButton1.Checked Then
             For count = 1 To 512
+                PRINOREN.Scene_Levels(1, count) = 0
             Next
 
         Else
              For count = 1 To 512
+                PRINOREN.Scene_Levels(2, count) = 0
             Next
 
         End If

@@ -85,6 +85,7 @@ Module Shared_Stuff
     Public Sub thread_frm_output4()
         FRM_DMX_OUTPUT4 = New DMX_Output4
         Call FRM_DMX_OUTPUT4.ShowDialog()
+        FRM_DMX_OUTPUT4.Dispose()
     End Sub
 
 #Region "generic functions"

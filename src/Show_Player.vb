@@ -60,7 +60,7 @@ L0:
         Dim idx As Integer
         myNode = Tree_Cues.SelectedNode
         idx = Tree_Cues.SelectedNode.Index
-        If idx > Tree_Cues.GetNodeCount(False) Then Exit Sub
+        If idx >= Tree_Cues.GetNodeCount(False) - 1 Then Exit Sub
         Tree_Cues.SelectedNode.Remove()
         Tree_Cues.Nodes.Insert(idx + 1, myNode)
         Tree_Cues.SelectedNode = myNode

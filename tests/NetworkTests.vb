@@ -91,10 +91,15 @@ Public Class NetworkTests
         Request("Record_selective$x@1@2@7")
         Assert.Equal("MAPALLCHAN$513;" & vbCrLf & "SETDMX$20@0;" & vbCrLf & "SETDMX$21@55;" & vbCrLf, System.IO.File.ReadAllText(System.IO.Path.Combine(show, "cue_mem7.txt")))
         PRINOREN.Setlevel_ChannelDMX(1, 21, 0)
+        PRINOREN.Setlevel_ChannelDMX(1, 3, 17)
+        TestProgram.OnUi(AddressOf SAVE_SETTINGS_FILE)
         Request("cue_mem$/../7")
         Assert.Equal(0, PRINOREN.Scene_Levels(1, 21))
         Request("cue_mem$7")
         Assert.Equal(55, PRINOREN.Scene_Levels(1, 21))
+        Assert.Equal(17, PRINOREN.Scene_Levels(1, 3))
+        Assert.Equal(40, PRINOREN.DMX_CHAN_PATCH(4))
+        Assert.Equal(5, PRINOREN.DMX_CHAN_PATCH(5))
     End Sub
 End Class
 

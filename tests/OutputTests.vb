@@ -34,18 +34,23 @@ Public Class OutputTests
                          End Sub)
         ' The own-thread Output 4 runs on a thread of its own. The main window's thread waits
         ' meanwhile, as Mono's drawing takes one thread at a time.
-        Dim shown As String = ""
+        ' Closing it and choosing the menu item again opens a new one that follows the levels.
+        Dim shown As New List(Of String)
         TestProgram.OnUi(Sub()
                              FRM_DMX_OUTPUT4 = Nothing
-                             FRM_MAIN.MenuItem25.PerformClick()
-                             TestProgram.WaitFor(Function() FRM_DMX_OUTPUT4 IsNot Nothing AndAlso FRM_DMX_OUTPUT4.Timer1.Enabled)
-                             FRM_DMX_OUTPUT4.Invoke(New MethodInvoker(Sub()
-                                                                          TestProgram.CallPrivate(FRM_DMX_OUTPUT4, "Timer1_Tick", Nothing, EventArgs.Empty)
-                                                                          shown = TestProgram.GetPrivate(FRM_DMX_OUTPUT4, "dmxdsp")(2).Text
-                                                                          FRM_DMX_OUTPUT4.Close()
-                                                                      End Sub))
-                             BlankThread.Join()
+                             For Each level As Byte In New Byte() {255, 128}
+                                 Dim closed As DMX_Output4 = FRM_DMX_OUTPUT4
+                                 PRINOREN.Setlevel_ChannelDMX(1, 1, level)
+                                 FRM_MAIN.MenuItem25.PerformClick()
+                                 TestProgram.WaitFor(Function() FRM_DMX_OUTPUT4 IsNot closed AndAlso FRM_DMX_OUTPUT4.Timer1.Enabled)
+                                 FRM_DMX_OUTPUT4.Invoke(New MethodInvoker(Sub()
+                                                                              TestProgram.CallPrivate(FRM_DMX_OUTPUT4, "Timer1_Tick", Nothing, EventArgs.Empty)
+                                                                              shown.Add(TestProgram.GetPrivate(FRM_DMX_OUTPUT4, "dmxdsp")(2).Text)
+                                                                              FRM_DMX_OUTPUT4.Close()
+                                                                          End Sub))
+                                 BlankThread.Join()
+                             Next
                          End Sub)
-        Assert.Equal("100", shown)
+        Assert.Equal({"100", "50"}, shown)
     End Sub
 End Class

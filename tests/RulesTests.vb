@@ -34,6 +34,9 @@ Public Class OutputCalcTests
         Assert.Equal(150, dmx.DMX_Output_Levels(1))
         Assert.Equal(128, dmx.Scene_Level_Master(1))
         Assert.Equal(127, dmx.Scene_Level_Master(2))
+        dmx.SetSceneMasterlevel_fromGUI(1, 255)
+        dmx.SetScenecrossfadelevel_fromGUI(64, 2, 3)
+        Assert.Equal(200, dmx.DMX_Output_Levels(1))
     End Sub
 
     <Fact> Public Sub Program_level_sets_the_channel_and_flash_wins_over_it()

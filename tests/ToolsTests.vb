@@ -54,6 +54,12 @@ Public Class ToolsTests
                              cli.Button1.PerformClick()
                              Assert.Equal({"5<=200", "7<=50%"}, cli.ListBox1.Items.Cast(Of Object).Skip(help).Take(2).Select(Function(item) CStr(item)))
                              Assert.Equal(help + 3, cli.ListBox1.Items.Count)
+                             cli.Button2.PerformClick()
+                             Assert.Equal(0, PRINOREN.Scene_Levels(2, 7))
+                             Assert.Equal(200, PRINOREN.DMX_Output_Levels(5))
+                             cli.RadioButton1.Checked = True
+                             cli.Button2.PerformClick()
+                             Assert.Equal(0, PRINOREN.DMX_Output_Levels(5))
                              cli.Close()
                          End Sub)
     End Sub
