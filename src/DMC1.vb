@@ -247,7 +247,7 @@ Public Class DMC1
 
     Public Sub dmc1_Percent_Bar(ByVal percent As Byte, ByVal side As lcdside, ByVal serial As Rs232)
         ' Two three-byte commands are written at offsets 0 and 3.
-        Dim BUFFER(6) As Byte
+        Dim BUFFER(5) As Byte
 
         ' Cases are tested top-down, so each bound only catches values at or above the one before.
         ' Percent 89 alone falls in Case Is < 90. From 99 up, which includes 100 to 255, both

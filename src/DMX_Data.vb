@@ -301,16 +301,16 @@ L0:
         Try
             ' Frame layout: 126, label, data length low and high byte, start code 0, channel
             ' levels, then 231.
-            Dim Msg(Get_ActiveCount() + 4) As Byte '6 + numbytes - 1
+            Dim Msg(Get_ActiveCount() + 5) As Byte '6 + numbytes - 1
             Msg(0) = 126
             Msg(1) = 6
-            If Get_ActiveCount() > 255 Then
-                ' Encodes the count as low byte plus 256 times the high byte. Example: 300 gives
-                ' 44 and 1.
-                Msg(2) = Get_ActiveCount() - 255 - 1
-                Msg(3) = 1
+            If Get_ActiveCount() + 1 > 255 Then
+                ' The data length counts the start code, as low byte plus 256 times the high
+                ' byte. Example: 300 channels give 301, sent as 45 and 1.
+                Msg(2) = (Get_ActiveCount() + 1) Mod 256
+                Msg(3) = (Get_ActiveCount() + 1) \ 256
             Else
-                Msg(2) = Get_ActiveCount()
+                Msg(2) = Get_ActiveCount() + 1
                 Msg(3) = 0
             End If
             Msg(4) = 0
@@ -318,7 +318,7 @@ L0:
             For i = 1 To Get_ActiveCount()
                 Msg(4 + i) = DMX_Output_Levels(i)
             Next
-            Msg(Get_ActiveCount() + 4) = 231
+            Msg(Get_ActiveCount() + 5) = 231
             RS232_device1.PurgeBuffer(Rs232.PurgeBuffers.RXClear Or Rs232.PurgeBuffers.TxClear)
             RS232_device1.Write(Msg)
         Catch ex As Exception
@@ -335,8 +335,8 @@ L0:
         send_msg(0) = 126
         send_msg(1) = 6
         If Get_ActiveCount() + 1 > 255 Then
-            send_msg(2) = 255
-            send_msg(3) = Get_ActiveCount() + 1 - 255
+            send_msg(2) = (Get_ActiveCount() + 1) Mod 256
+            send_msg(3) = (Get_ActiveCount() + 1) \ 256
         Else
             send_msg(2) = Get_ActiveCount() + 1
             send_msg(3) = 0
@@ -355,8 +355,8 @@ L0:
         send_msg(0) = 126
         send_msg(1) = 7
         If Get_ActiveCount() + 1 > 255 Then
-            send_msg(2) = 255
-            send_msg(3) = Get_ActiveCount() + 1 - 255
+            send_msg(2) = (Get_ActiveCount() + 1) Mod 256
+            send_msg(3) = (Get_ActiveCount() + 1) \ 256
         Else
             send_msg(2) = Get_ActiveCount() + 1
             send_msg(3) = 0
@@ -599,8 +599,9 @@ L0:
 
 #Region "Recive DMX"
     ''' <summary>
-    ''' A frame ends at the first 231 byte. The buffer position is reset before parsing. More than
-    ''' 701 bytes without a 231 discards what was gathered.
+    ''' A frame ends at the first 231 byte at or past the end that its data length gives, so a level
+    ''' of 231 does not cut it. The buffer position is reset before parsing. More than 701 bytes
+    ''' without such an end discards what was gathered.
     ''' </summary>
     Private Sub serialDMX_CommEvent(ByVal source As Rs232, ByVal Mask As Rs232.EventMasks) Handles RS232_device1.CommEvent
         'Recived DMX
@@ -615,7 +616,7 @@ L0:
                 DMXReciveBUFFER(DMXReciveBUFFERlength) = inputdata(i)
                 DMXReciveBUFFERlength += 1
 
-                If inputdata(i) = 231 Then
+                If inputdata(i) = 231 And DMXReciveBUFFERlength >= 5 + DMXReciveBUFFER(2) + DMXReciveBUFFER(3) * 256 Then
                     'Look at buffer
                     DMXReciveBUFFERlength = 0
                     parse_DMX_Recive(DMXReciveBUFFER)
@@ -651,7 +652,7 @@ L1:
                     If DMXReciveBUFFERlength > 4 Then
                         ' A frame is complete after 4 header bytes, the declared data bytes and
                         ' the end byte.
-                        If DMXReciveBUFFERlength >= 5 + DMXReciveBUFFER(2) + DMXReciveBUFFER(3) * 255 Then
+                        If DMXReciveBUFFERlength >= 5 + DMXReciveBUFFER(2) + DMXReciveBUFFER(3) * 256 Then
                             'Look at messageBUFFER
 
                             DMXReciveBUFFERlength = 0
@@ -679,12 +680,12 @@ L1:
         If input(1) = 5 Then
             'THIS IS AMESAGE TO SET DMX LEVELS
 
-            decode_DMX_Recive(input(1), input, input(2) + input(3) * 255)
+            decode_DMX_Recive(input(1), input, input(2) + input(3) * 256)
 
         ElseIf input(1) = 9 Then
 
             'dmx chan rec seing has been changed
-            decode_DMX_Recive_onchange(input(1), input, input(2) + input(3) * 255)
+            decode_DMX_Recive_onchange(input(1), input, input(2) + input(3) * 256)
 
 
         End If

@@ -79,9 +79,8 @@ Public Class DMX_Output4
                 ' Cell k shows the level of DMX_CHAN_PATCH(k), always shaded toward red.
                 bgv = 255 - PRINOREN.DMX_Output_Levels(PRINOREN.DMX_CHAN_PATCH(i + (16 * o)))
                 dmxdsp(i + (16 * o)).BackColor = Color.FromArgb(255, bgv, bgv)
-                ' Level 128 gives 50.196..., and the text before "." keeps 50; a culture that
-                ' writes a comma keeps the whole string.
-                bgvt = PRINOREN.DMX_Output_Levels(PRINOREN.DMX_CHAN_PATCH(i + (16 * o))) / 255 * 100
+                ' Level 128 gives 50.196..., and Int keeps 50 in any culture.
+                bgvt = Int(PRINOREN.DMX_Output_Levels(PRINOREN.DMX_CHAN_PATCH(i + (16 * o))) / 255 * 100)
                 dmxdsp(i + (16 * o)).Text = bgvt.Split(".")(0)
 
             Next

@@ -252,9 +252,9 @@ Public Class Form_CrossFaders
         ' Value throws.
         ChanFader(actualchan).Value = dmxlvl
         Chantxt255(actualchan).Text = dmxlvl
-        ' For example, 128 gives 50.19..., and the split keeps "50", so the percentage is
+        ' For example, 128 gives 50.19..., and Int keeps 50 in any culture, so the percentage is
         ' truncated rather than rounded.
-        Chantxt100(actualchan).Text = dmxlvl / 255 * 100
+        Chantxt100(actualchan).Text = Int(dmxlvl / 255 * 100)
         Chantxt100(actualchan).Text = Chantxt100(actualchan).Text.Split("."c)(0)
 
     End Sub
@@ -329,7 +329,9 @@ Public Class Form_CrossFaders
     End Sub
 
     Private Sub btn_blackout_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btn_blackout.KeyUp
-        ' Releasing any key while the button has focus also toggles blackout.
+        ' Releasing Enter while the button has focus also toggles blackout. Space already clicks
+        ' it, and other keys, such as the Tab that moved focus here, leave it alone.
+        If e.KeyCode <> Keys.Enter Then Exit Sub
         If PRINOREN.DMX_BLACKOUT(1) = True Then
             PRINOREN.BLACKOUT_SET(False)
         Else

@@ -49,7 +49,7 @@ Public Class Form_FXRunners
             '
             'GroupBox1
             '
-            Me.FXGroupBox1(count).Location = New System.Drawing.Point(8, 32 * count)
+            Me.FXGroupBox1(count).Location = New System.Drawing.Point(8, 48 * count)
             Me.FXGroupBox1(count).Size = New System.Drawing.Size(200, 48)
             Me.FXGroupBox1(count).TabStop = False
             Me.FXGroupBox1(count).Text = "FX1"
@@ -104,9 +104,10 @@ Public Class Form_FXRunners
         If Me.bpmmode = 1 Then
             Me.bpmend = Now.Ticks
             ' Ticks are 100 ns, so dividing by 10000 gives milliseconds. Taps 0.5 s apart give
-            ' 5,000,000 ticks, which is 500 ms. A gap of 1500 ms or more, the slider's maximum, is
-            ' not used as a tempo; that tap starts a new measurement instead.
-            If (Me.bpmend - Me.bpmstart) / 10000 < 1500 Then
+            ' 5,000,000 ticks, which is 500 ms. A gap of 1500 ms or more, the slider's maximum, or
+            ' below its 100 ms minimum is not used as a tempo; that tap starts a new measurement
+            ' instead.
+            If (Me.bpmend - Me.bpmstart) / 10000 < 1500 And (Me.bpmend - Me.bpmstart) / 10000 >= Me.HScrollBar1.Minimum Then
                 ' The same millisecond gap goes to the slider, the timer and the label so all
                 ' three show one tempo.
                 Me.HScrollBar1.Value = (Me.bpmend - Me.bpmstart) / 10000

@@ -547,6 +547,9 @@ ERROR_HANDLER:
     End Sub
 
     Private Sub btn_blackout_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btn_blackout.KeyUp
+        ' Only Enter toggles here: Space already clicks the button, and other keys, such as the
+        ' Tab that moved focus here, leave blackout alone.
+        If e.KeyCode <> Keys.Enter Then Exit Sub
         If PRINOREN.DMX_BLACKOUT(1) = True Then
             PRINOREN.BLACKOUT_SET(False)
         Else

@@ -383,9 +383,11 @@ Public Class JS_MAIN
     End Sub
 
     ''' <summary>
-    ''' Any key released while the button has focus toggles blackout, the same as a click.
+    ''' Enter released while the button has focus toggles blackout, the same as a click. Space
+    ''' already clicks it, and other keys, such as the Tab that moved focus here, leave it alone.
     ''' </summary>
     Private Sub btn_blackout_KeyUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles btn_blackout.KeyUp
+        If e.KeyCode <> Keys.Enter Then Exit Sub
         If PRINOREN.DMX_BLACKOUT(1) = True Then
             PRINOREN.BLACKOUT_SET(False)
         Else

@@ -29,8 +29,10 @@ Public Class JS_Network
     Public clientIPports As New Hashtable
     Public Function clientIPportsADD(ByVal remoteip As String, ByVal port As Integer)
         Try
-            clientIPports.Remove(remoteip)
-            clientIPports.Add(remoteip, port)
+            SyncLock clientIPports
+                clientIPports.Remove(remoteip)
+                clientIPports.Add(remoteip, port)
+            End SyncLock
         Catch excpt As Exception
             Log_Error(excpt.Message, "Network_Module", "clientIPportsADD", False)
         End Try
@@ -59,10 +61,13 @@ Public Class JS_Network
 
     Sub UdpListener()
         Try
-            Dim ListnerResponseBytes As Byte() = UdpClient_Listener.Receive(RemoteClientIp)
+            ' Each thread keeps its own sender, as the next listener thread receives meanwhile.
+            Dim sender As New IPEndPoint(IPAddress.Any, 0)
+            Dim ListnerResponseBytes As Byte() = UdpClient_Listener.Receive(sender)
             UdpListener_Run()
-            Me.TextBox1.Text = Encoding.ASCII.GetChars(ListnerResponseBytes) & """"
-            JS_Parse_NetRequest(RemoteClientIp.Address.ToString, Encoding.ASCII.GetChars(ListnerResponseBytes))
+            ' The text box is set on the window's own thread.
+            Me.BeginInvoke(New MethodInvoker(Sub() Me.TextBox1.Text = Encoding.ASCII.GetChars(ListnerResponseBytes) & """"))
+            JS_Parse_NetRequest(sender.Address.ToString, Encoding.ASCII.GetChars(ListnerResponseBytes))
 
         Catch excpt As Exception
             Log_Error(excpt.Message, "Network_Module", "UdpListener", False)
@@ -175,6 +180,11 @@ Public Class JS_Network
         Stop_UpdListener()
     End Sub
 
+    ' The listener ends with its window, and starts again when the window is opened anew.
+    Private Sub JS_Network_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
+        Stop_UpdListener()
+    End Sub
+
     Sub SEND_server_PING_ACK(ByVal remoteip As String, ByVal Version As String)
         Dim UDPclient As New UdpClient()
         Dim UDP1SendData() As Byte = New Byte() {}
@@ -189,6 +199,7 @@ Public Class JS_Network
         Catch excp As Exception
             MsgBox(excp.Message)
         End Try
+        UDPclient.Close()
     End Sub
 
     Sub SEND_Lights_object(ByVal remoteip As String, ByVal Version As String)
@@ -205,6 +216,7 @@ Public Class JS_Network
         Catch excp As Exception
             MsgBox(excp.Message)
         End Try
+        UDPclient.Close()
 
     End Sub
 
@@ -223,6 +235,7 @@ Public Class JS_Network
         Catch excp As Exception
             MsgBox(excp.Message)
         End Try
+        UDPclient.Close()
 
     End Sub
 
@@ -241,6 +254,7 @@ Public Class JS_Network
         Catch excp As Exception
             MsgBox(excp.Message)
         End Try
+        UDPclient.Close()
     End Sub
 
     Sub SEND_DMXOutValues(ByVal remoteip As String)
@@ -275,13 +289,13 @@ Public Class JS_Network
             For i As Integer = 18 To 529
                 Data(i) = PRINOREN.DMX_Output_Levels(i - 17)
             Next
-            Data(529) = 0
             a = UDPclient.Send(Data, Data.Length)
 
 
         Catch excp As Exception
             MsgBox(excp.Message)
         End Try
+        UDPclient.Close()
     End Sub
 
     Public Sub SEND_file_exists_response(ByVal remoteip As String, ByVal filename As String, ByVal parm2 As String, ByVal flag As Boolean)
@@ -298,6 +312,7 @@ Public Class JS_Network
         Catch excp As Exception
             MsgBox(excp.Message)
         End Try
+        UDPclient.Close()
 
     End Sub
 

@@ -32,7 +32,7 @@ Public Class JS_TRACK
    STR_ComputerName = objMgmt.Item("csname").ToString
   Next
   ' getlocalip supplies its own "&CLIENTIP=" prefix.
-  MyURL = TrackAppURL & System.Windows.Forms.Application.ProductVersion.ToString & ("&PCNAME=") & STR_ComputerName & ("&OS_Version=") & STR_OSVersion & getlocalip() & "&app_path=" & System.Windows.Forms.Application.StartupPath.ToString
+  MyURL = TrackAppURL & System.Windows.Forms.Application.ProductVersion.ToString & ("&PCNAME=") & STR_ComputerName & ("&OS_Version=") & STR_OSVersion & getlocalip() & "&app_path=" & Uri.EscapeDataString(System.Windows.Forms.Application.StartupPath.ToString)
  End Sub
 
  ''' <summary>
@@ -41,23 +41,25 @@ Public Class JS_TRACK
  ''' </summary>
  Sub Send_URL()
   Dim Primary_data As String
+  ' The version parts are compared as numbers; build metadata after a "+" takes no part.
+  Dim ThisVersion As New Version(System.Windows.Forms.Application.ProductVersion.Split("+"c)(0))
 
   Primary_data = DownloadWEBData(MyURL, "none", "none")
   ' Drops the last two characters of the reply as its line ending. A reply shorter than two
   ' characters throws.
   Primary_data = Primary_data.Substring(0, Primary_data.Length - 2)
-  ' CompareTo orders the strings as text, so "1.10" comes before "1.9". A result of 1 means this
-  ' build is newer than the release, so the beta and then the developer channel are asked next.
-  Select Case System.Windows.Forms.Application.ProductVersion.CompareTo(Primary_data)
+  ' A result of 1 means this build is newer than the release, so the beta and then the developer
+  ' channel are asked next.
+  Select Case ThisVersion.CompareTo(New Version(Primary_data))
    Case 1
     Primary_data = DownloadWEBData(MyURL & "&Beta=1", "none", "none")
     Primary_data = Primary_data.Substring(0, Primary_data.Length - 2)
 
-    Select Case System.Windows.Forms.Application.ProductVersion.CompareTo(Primary_data)
+    Select Case ThisVersion.CompareTo(New Version(Primary_data))
      Case 1
       Primary_data = DownloadWEBData(MyURL & "&Beta=2", "none", "none")
       Primary_data = Primary_data.Substring(0, Primary_data.Length - 2)
-      Select Case System.Windows.Forms.Application.ProductVersion.CompareTo(Primary_data)
+      Select Case ThisVersion.CompareTo(New Version(Primary_data))
        Case 1
         FRM_MAIN.Lbl_upgrade.Text = "Developer Alpha Release"
        Case 0
@@ -145,7 +147,9 @@ Public Class JS_TRACK
   Dim sResult As String = System.Text.Encoding.Default.GetString(aRetVal)
 
 
-  ' Hands back the client used, so the caller can read its response headers.
+  ' Hands back the client used, so the caller can read its response headers; they stay readable
+  ' after Dispose.
+  wWebClient1.Dispose()
   wWebclient = wWebClient1
 
   Return sResult

@@ -308,6 +308,7 @@ ErrHandler:
                 debugstring = JS_SettingsParser.Main(filedata)
 
                 PRINOREN.Set_Scene_cue_custom(sceneindex, JS_SettingsFile.fill_CUE_to_app())
+                Return True
 
             Catch ex As Exception
                 ' With ignore_error set, a missing or bad file is neither logged nor shown.

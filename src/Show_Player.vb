@@ -251,7 +251,6 @@ L0:
     End Sub
 
     Private Sub cmd_save_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmd_save.Click
-        unsaved_notice_off()
         Try
             If Directory.Exists(Shared_Stuff.SHOWFOLDER) = False Then Directory.CreateDirectory(Shared_Stuff.SHOWFOLDER)
             ' Overwrites the playlist with one Tag per line in the current tree order. An empty
@@ -263,6 +262,7 @@ L0:
             Next
             sw.Flush()
             sw.Close()
+            unsaved_notice_off()
         Catch ex As Exception
             Shared_Stuff.Log_Error(ex.Message, "Show_Player", "cmd_save_Click", False)
             MsgBox("Save failed")
@@ -336,6 +336,7 @@ L0:
             Tree_Cues.Nodes.Add(cueid.Value & " - " & cueduration.Text & " - " & cuedesc.Text)
             Tree_Cues.Nodes(Tree_Cues.GetNodeCount(False) - 1).Tag = cueid.Value & "|" & cueduration.Text & "|" & cuedesc.Text & "|" & cuefile.Text
         End If
+        unsaved_notice_on()
 
         Tree_Cues.Enabled = True
         GroupBox4.Enabled = True

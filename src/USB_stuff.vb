@@ -33,8 +33,9 @@ Public Class USB_Stuff
             Me.cmd_usb_connect.Enabled = False
             Me.usb_com_port.Enabled = False
             FRM_MAIN.Gui_DMX_Comm_Status_Refresh()
-            ' This toggles auto-send rather than forcing it on, so if auto-send was already on,
-            ' opening the port turns it off.
+            ' The toggle below turns auto-send on, as it is cleared first; Art-Net TX may have
+            ' turned it on already.
+            PRINOREN.Set_DMX_autosend(False)
             cmd_start_tx1_Click(sender, e)
         Catch ex As Exception
             Log_Error(ex.Message, "USB_Stuff", "cmd_usb_connect_Click", False)

@@ -381,12 +381,16 @@ ErrorHandler:
                     ' Start it without playlist: this simplifies it a lot - then let our scripts load the playlist if preferred;
                     '       this way playlist can be managed more easily through our scripts without winamp interaction completly.
                     mvarhWnd = Shell2hWnd(Path2WinampExe & " /CLASS=" & """" & WindowClassName & """", CShort(IIf(WindowHidden, ShellWindowStyle.vbHidden, ShellWindowStyle.vbNormalNoFocus)))
+                    ' The new instance needs a moment to create its window: isRunning looks it up
+                    ' by class, replacing the handle Shell2hWnd returned, for up to 5 s.
+                    Dim waitUntil As Date = Now.AddSeconds(5)
+                    Do Until isRunning Or Now > waitUntil
+                        System.Threading.Thread.Sleep(100)
+                    Loop
                     ' Sends the stop command (40047, "stop" in the command table) to the new
                     ' instance, leaving it stopped with no playlist loaded by this class.
                     sm_L(40047)
-                    ' The window is looked up again by class here, which replaces the handle
-                    ' Shell2hWnd returned. If the window is not there yet, openWinamp returns
-                    ' False.
+                    ' If the window is still not there, openWinamp returns False.
                     If isRunning Then
                         WA_getVersion()
                         openWinamp = True
@@ -478,7 +482,7 @@ ErrorHandler:
             currentTrackNumber = WA_getTrackNumber() '0 if stopped
         End If
 ExitFunction:
-        mvarLastAction = "pause"
+        mvarLastAction = "unpause"
         Exit Function
 ErrorHandler:
         modPublicDeclares.RaiseError(9999, "WinampPlayer:unpause_ Method", Nothing)
@@ -505,7 +509,8 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         If isRunning Then
             sm_L(40060)
-            FF5sec_ = sm_S(104) = "3"
+            ' The seek succeeds while a track is playing (1) or paused (3).
+            FF5sec_ = sm_S(104) <> "0"
         End If
 ExitFunction:
         mvarLastAction = "FF5sec"
@@ -518,7 +523,7 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         If isRunning Then
             sm_L(40061)
-            RW5sec_ = sm_S(104) = "3"
+            RW5sec_ = sm_S(104) <> "0"
         End If
 ExitFunction:
         mvarLastAction = "RW5sec"
@@ -1231,7 +1236,8 @@ ErrorHandler:
         If Trim(FullpathFilename) = "" Then Exit Function
 
         Dim lFh As Integer = CreateFile(FullpathFilename, GENERIC_READ, 0, 0, OPEN_EXISTING, 0, 0)
-        If lFh Then
+        ' A failed open returns INVALID_HANDLE_VALUE (-1), not 0.
+        If lFh <> -1 Then
             hn_FileExists = True
             Call CloseHandle(lFh)
         End If
@@ -1532,6 +1538,7 @@ ErrorHandler:
                 End If
             End If
         Loop While lProcessExitCode = STATUS_PENDING
+        Call CloseHandle(lProcessHandle)
         ShellAndWait = True
 
 ExitFunction:

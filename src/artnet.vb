@@ -21,7 +21,7 @@ Module artnet
     Private udpClient As New UdpClient
 
     Public RemoteClientIp As New IPEndPoint(IPAddress.Any, 0)
-    Dim ARTPoll_listen_counter = 0
+    Dim ARTPoll_listen_counter As Integer = 0
 
     Sub SEND_DMX3(ByVal ARTNETNODE_IP As String)
         Try
@@ -62,7 +62,6 @@ Module artnet
             For arb = 18 To 529
                 bytCommand(arb) = PRINOREN.DMX_Output_Levels(arb - 17)
             Next
-            bytCommand(529) = AscW(Chr(0))
             intBytesSent = udpClient.Send(bytCommand, bytCommand.Length)
         Catch ex As Exception
             MsgBox(ex.Message)
@@ -110,23 +109,27 @@ Module artnet
     Private Sub UdpListenerARTNET()
         Try
             Dim recive() As Byte
-            ' Blocks until a datagram arrives, then fills RemoteClientIp with the sender.
-            recive = UdpClient_ListenerARTNET.Receive(RemoteClientIp)
+            ' Each thread keeps its own sender, as the next listener thread receives meanwhile.
+            Dim sender As New IPEndPoint(IPAddress.Any, 0)
+            ' Blocks until a datagram arrives, then fills sender.
+            recive = UdpClient_ListenerARTNET.Receive(sender)
 
             ' The next listener starts before parsing, so the next reply can be taken while this
             ' one is recorded.
             UdpListenerARTNET_Run() 'start up thread to listen again
             ' Every datagram counts toward the limit, not only poll replies.
-            ARTPoll_listen_counter = ARTPoll_listen_counter + 1
+            Threading.Interlocked.Increment(ARTPoll_listen_counter)
 
             ' Opcode high byte 33 (0x2100) is ArtPollReply. A datagram shorter than 10 bytes
             ' throws here and is logged.
             If recive(9) = 33 Then
                 ' Each node address is kept only once.
-                If PRINOREN.ARTNETNODES.Contains(RemoteClientIp.Address.ToString) Then
-                Else
-                    PRINOREN.ARTNETNODES.Add(RemoteClientIp.Address.ToString)
-                End If
+                SyncLock PRINOREN.ARTNETNODES
+                    If PRINOREN.ARTNETNODES.Contains(sender.Address.ToString) Then
+                    Else
+                        PRINOREN.ARTNETNODES.Add(sender.Address.ToString)
+                    End If
+                End SyncLock
             End If
 
         Catch ex As Exception

@@ -245,6 +245,8 @@ Public Class frm_music
         dmc1_output.Timeout = 1500
 
         dmc1_output.Open()
+        ' A port that can't be opened is logged, and the console is not started.
+        If Not dmc1_output.IsOpen Then Log_Error(Err.Description, "frm_music", "Button2_Click") : Exit Sub
         dmc1_output.Dtr = (True)
         dmc1_output.Rts = (True)
         Dim initbytes(2) As Byte
@@ -456,6 +458,7 @@ interface_error:
         dmc1_output.Parity = (Rs232.DataParity.Parity_None)
         dmc1_output.Timeout = (1500)
         dmc1_output.Open()
+        If Not dmc1_output.IsOpen Then Log_Error(Err.Description, "frm_music", "Button3_Click") : Exit Sub
         dmc1_output.Dtr = (True)
         dmc1_output.Rts = (True)
         dmc1_output.EnableEvents()

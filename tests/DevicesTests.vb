@@ -9,8 +9,9 @@ Public Class DevicesTests
                 PRINOREN.Set_ActiveCount(4)
                 PRINOREN.Setlevel_ChannelDMX(1, 1, 10)
                 PRINOREN.Setlevel_ChannelDMX(1, 3, 200)
+                PRINOREN.Setlevel_ChannelDMX(1, 4, 44)
                 PRINOREN.TX_DMX()
-                Assert.Equal(New Byte() {126, 6, 4, 0, 0, 10, 0, 200, 231}, pair.Receive(9))
+                Assert.Equal(New Byte() {126, 6, 5, 0, 0, 10, 0, 200, 44, 231}, pair.Receive(10))
             Finally
                 PRINOREN.RS232_device1.Close()
             End Try
@@ -28,8 +29,31 @@ Public Class DevicesTests
                 TestProgram.WaitFor(Function() PRINOREN.Scene_Levels(1, 3) = 60)
                 Assert.Equal(40, PRINOREN.Scene_Levels(1, 1))
                 Assert.Equal(50, PRINOREN.Scene_Levels(1, 2))
+                ' A full universe: data length 514 (status, start code, 512 levels) is 2 plus 2 * 256.
+                Dim frame(518) As Byte
+                frame(0) = 126 : frame(1) = 5 : frame(2) = 2 : frame(3) = 2
+                frame(517) = 77 : frame(518) = 231
+                pair.Send(frame)
+                TestProgram.WaitFor(Function() PRINOREN.Scene_Levels(1, 512) = 77)
             Finally
                 PRINOREN.RS232_device2.Close()
+            End Try
+        End Using
+    End Sub
+
+    <Fact> Public Sub Output_widget_frame_with_a_level_of_231_lands_whole_in_scene_1()
+        TestProgram.NewShow()
+        Using pair As New SerialPair(7)
+            PRINOREN.RS232_device1.Port = 7
+            PRINOREN.RS232_device1.Open()
+            PRINOREN.RS232_device1.EnableEvents()
+            Try
+                pair.Send(New Byte() {126, 5, 5, 0, 0, 0, 231, 50, 60, 231})
+                TestProgram.WaitFor(Function() PRINOREN.Scene_Levels(1, 3) = 60)
+                Assert.Equal(231, PRINOREN.Scene_Levels(1, 1))
+                Assert.Equal(50, PRINOREN.Scene_Levels(1, 2))
+            Finally
+                PRINOREN.RS232_device1.Close()
             End Try
         End Using
     End Sub
@@ -43,6 +67,8 @@ Public Class DeviceWindowTests
     <Fact> Public Sub Devices_and_Settings_opens_the_port_and_sends_every_change()
         TestProgram.NewShow()
         PRINOREN.Set_ActiveCount(3)
+        ' As Art-Net TX leaves it: the connect still turns auto-send on.
+        PRINOREN.Set_DMX_autosend(True)
         Using pair As New SerialPair(7)
             TestProgram.OnUi(Sub()
                                  FRM_MAIN.MenuItem15.PerformClick()
@@ -51,9 +77,9 @@ Public Class DeviceWindowTests
                              End Sub)
             Try
                 Assert.True(PRINOREN.GET_DMX_autosend())
-                Assert.Equal(New Byte() {126, 6, 3, 0, 0, 0, 0, 231}, pair.Receive(8))
+                Assert.Equal(New Byte() {126, 6, 4, 0, 0, 0, 0, 0, 231}, pair.Receive(9))
                 PRINOREN.Setlevel_ChannelSoft(1, 2, 44)
-                Assert.Equal(New Byte() {126, 6, 3, 0, 0, 0, 44, 231}, pair.Receive(8))
+                Assert.Equal(New Byte() {126, 6, 4, 0, 0, 0, 44, 0, 231}, pair.Receive(9))
             Finally
                 TestProgram.OnUi(Sub()
                                      FRM_USB_STUFF.cmd_usb_end.PerformClick()

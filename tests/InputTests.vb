@@ -1,5 +1,5 @@
 ''' <summary>
-''' The scene fader windows and the crossfader window.
+''' The scene fader windows, the crossfader window and the FX Runners tap.
 ''' </summary>
 <Collection("Program")>
 Public Class InputTests
@@ -31,6 +31,10 @@ Public Class InputTests
                              TestProgram.CallPrivate(faders, "Masterfader_Scroll", master, EventArgs.Empty)
                              Assert.Equal(100, PRINOREN.Scene_Level_Master(2))
 
+                             ' The release of the Tab that moved focus onto blackout leaves it alone.
+                             TestProgram.CallPrivate(faders, "btn_blackout_KeyUp", faders.btn_blackout, New KeyEventArgs(Keys.Tab))
+                             Assert.False(PRINOREN.DMX_BLACKOUT(1))
+
                              faders.S_StartPage.Value = 17
                              TestProgram.CallPrivate(faders, "S_StartPage_Scroll", faders.S_StartPage, EventArgs.Empty)
                              Assert.Equal("17", flash.Text)
@@ -51,7 +55,21 @@ Public Class InputTests
                              faders(4).Value = 100
                              TestProgram.CallPrivate(window, "chanfader_Scroll", faders(4), EventArgs.Empty)
                              Assert.Equal(100, PRINOREN.GrandMaster_Level(1))
+                             TestProgram.CallPrivate(window, "btn_blackout_KeyUp", window.btn_blackout, New KeyEventArgs(Keys.Space))
+                             Assert.False(PRINOREN.DMX_BLACKOUT(1))
+                             TestProgram.CallPrivate(window, "btn_blackout_KeyUp", window.btn_blackout, New KeyEventArgs(Keys.Enter))
+                             Assert.True(PRINOREN.DMX_BLACKOUT(1))
                              window.Close()
+                         End Sub)
+    End Sub
+
+    <Fact> Public Sub FX_Runners_tap_faster_than_the_slider_minimum_starts_a_new_measurement()
+        TestProgram.OnUi(Sub()
+                             Using runners As New Form_FXRunners
+                                 TestProgram.CallPrivate(runners, "Tap1_Click", runners.Tap1, EventArgs.Empty)
+                                 TestProgram.CallPrivate(runners, "Tap1_Click", runners.Tap1, EventArgs.Empty)
+                                 Assert.Equal(100, runners.HScrollBar1.Value)
+                             End Using
                          End Sub)
     End Sub
 End Class

@@ -44,6 +44,9 @@ Public Class MainWindowTests
         Assert.Equal(0, PRINOREN.DMX_Output_Levels(2))
         TestProgram.OnUi(Sub() TestProgram.CallPrivate(FRM_MAIN, "btn_blackout_Click", FRM_MAIN, EventArgs.Empty))
         Assert.Equal(200, PRINOREN.DMX_Output_Levels(2))
+        ' Space has clicked the focused button already; its release adds no second toggle.
+        TestProgram.OnUi(Sub() TestProgram.CallPrivate(FRM_MAIN, "btn_blackout_KeyUp", FRM_MAIN.btn_blackout, New KeyEventArgs(Keys.Space)))
+        Assert.False(PRINOREN.DMX_BLACKOUT(1))
 
         Using pair As New SerialPair(7)
             PRINOREN.RS232_device1.Port = 7

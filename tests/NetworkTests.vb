@@ -25,15 +25,36 @@ Public Class NetworkTests
         TestProgram.OnUi(Sub() FRM_Network.JS_Parse_NetRequest("127.0.0.1", text & vbCr))
     End Sub
 
-    <Fact> Public Sub Listener_on_11000_takes_a_command()
+    <Fact> Public Sub Listener_on_11000_takes_a_command_and_shows_it_and_restarts_with_its_window()
         TestProgram.NewShow()
         Using client As UdpClient = Peer()
             Dim data() As Byte = Encoding.ASCII.GetBytes("blackoutON$x" & vbCr)
-            ' The main window's thread waits meanwhile, as the listener writes to the window.
+            ' As under a debugger: a control set from another thread throws.
+            Control.CheckForIllegalCrossThreadCalls = True
+            Try
+                client.Send(data, data.Length, "127.0.0.1", 11000)
+                TestProgram.WaitFor(Function() PRINOREN.DMX_BLACKOUT(1))
+            Finally
+                Control.CheckForIllegalCrossThreadCalls = False
+            End Try
+            Dim shown As String = ""
+            TestProgram.WaitFor(Function()
+                                    TestProgram.OnUi(Sub() shown = FRM_Network.TextBox1.Text)
+                                    Return shown.StartsWith("blackoutON$x")
+                                End Function)
+
+            ' Closing the window ends its listener; the window opened anew listens again.
+            Dim closed As JS_Network = FRM_Network
             TestProgram.OnUi(Sub()
-                                 client.Send(data, data.Length, "127.0.0.1", 11000)
-                                 TestProgram.WaitFor(Function() PRINOREN.DMX_BLACKOUT(1))
+                                 closed.Close()
+                                 FRM_MAIN.MenuItem42.PerformClick()
+                                 shown = FRM_Network.TextBox1.Text
                              End Sub)
+            TestProgram.WaitFor(Function() Not closed.UdpClient_Listener_Thread.IsAlive)
+            Assert.Equal("UDP Listen started 11000", shown)
+            data = Encoding.ASCII.GetBytes("blackoutOFF$x" & vbCr)
+            client.Send(data, data.Length, "127.0.0.1", 11000)
+            TestProgram.WaitFor(Function() Not PRINOREN.DMX_BLACKOUT(1))
         End Using
     End Sub
 
@@ -123,11 +144,13 @@ Public Class ArtNetTests
                 Assert.Equal({"127.0.0.1"}, PRINOREN.ARTNETNODES.Cast(Of String))
 
                 PRINOREN.Setlevel_ChannelDMX(1, 1, 123)
+                PRINOREN.Setlevel_ChannelDMX(1, 512, 45)
                 SEND_DMX3("127.0.0.1")
                 Dim packet() As Byte = node.Receive(New IPEndPoint(IPAddress.Any, 0))
                 Assert.Equal(530, packet.Length)
                 Assert.Equal("Art-Net", Encoding.ASCII.GetString(packet, 0, 7))
                 Assert.Equal(123, packet(18))
+                Assert.Equal(45, packet(529))
             End Using
         Finally
             Stop_UpdListenerARTNET()

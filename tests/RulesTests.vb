@@ -76,19 +76,25 @@ End Class
 
 <Collection("Program")>
 Public Class EnttecFrameTests
-    <Fact> Public Sub TX_DMX_counts_over_255_as_low_and_high_byte()
+    <Fact> Public Sub TX_DMX_and_the_blackout_frame_count_over_255_as_low_and_high_byte()
         TestProgram.NewShow()
         Using pair As New SerialPair(7)
             PRINOREN.RS232_device1.Port = 7
             PRINOREN.RS232_device1.Open()
             Try
-                PRINOREN.Set_ActiveCount(300)
-                PRINOREN.Setlevel_ChannelDMX(1, 299, 9)
+                ' 512 channels and the start code: 513 is 1 plus 2 * 256.
+                PRINOREN.Set_ActiveCount(512)
+                PRINOREN.Setlevel_ChannelDMX(1, 512, 9)
                 PRINOREN.TX_DMX()
-                Dim frame() As Byte = pair.Receive(305)
-                Assert.Equal(New Byte() {126, 6, 44, 1, 0}, frame.Take(5))
-                Assert.Equal(9, frame(303))
-                Assert.Equal(231, frame(304))
+                Dim frame() As Byte = pair.Receive(518)
+                Assert.Equal(New Byte() {126, 6, 1, 2, 0}, frame.Take(5))
+                Assert.Equal(9, frame(516))
+                Assert.Equal(231, frame(517))
+                PRINOREN.Send_DMX_black()
+                frame = pair.Receive(518)
+                Assert.Equal(New Byte() {126, 6, 1, 2, 0}, frame.Take(5))
+                Assert.Equal(0, frame(516))
+                Assert.Equal(231, frame(517))
             Finally
                 PRINOREN.RS232_device1.Close()
             End Try
@@ -151,7 +157,7 @@ Public Class CueFileTests
         TestProgram.NewShow()
         PRINOREN.Setlevel_ChannelDMX(1, 12, 33)
         SAVE_SCENE_CUE_FILE(1, "cue", "12")
-        LOAD_SCENE_CUE_FILE(3, "cue", "12", False)
+        Assert.True(LOAD_SCENE_CUE_FILE(3, "cue", "12", False))
         Assert.Equal(33, PRINOREN.Scene_Levels(3, 12))
     End Sub
 
@@ -204,10 +210,10 @@ Public Class ConsoleTests
             Try
                 dmc.dmc1_time("01:23:45", DMC1.lcdside.left, port)
                 Assert.Equal(New Byte() {&H90, 2, 0, &H90, 3, 1, &H90, 4, 2, &H90, 5, 3, &H90, 6, 4, &H90, 7, 5}, pair.Receive(18))
+                dmc.dmc1_Percent_Bar(89, DMC1.lcdside.left, port)
+                Assert.Equal(New Byte() {&H90, &HF, 63, &H90, &HF, 29}, pair.Receive(6))
                 dmc.dmc1_BPM("128", DMC1.lcdside.right, port)
                 Assert.Equal(New Byte() {&H90, &H18, 1, &H90, &H19, 2, &H90, &H1A, 8}, pair.Receive(9))
-                dmc.dmc1_Percent_Bar(89, DMC1.lcdside.left, port)
-                Assert.Equal(New Byte() {&H90, &HF, 63, &H90, &HF, 29, 0}, pair.Receive(7))
             Finally
                 port.Close()
             End Try

@@ -7,7 +7,8 @@ Public Class TrackerTests
         Dim port As Integer = CType(probe.LocalEndpoint, System.Net.IPEndPoint).Port
         probe.Stop()
         Dim log As New System.Text.StringBuilder
-        Dim info As New ProcessStartInfo("mono", "StubTracker.exe " & port & " 99.0.0 99.1.0 99.2.0") With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        ' The runner's own version, 2.9.3, is older than 10.0.0, though it sorts after it as text.
+        Dim info As New ProcessStartInfo("mono", "StubTracker.exe " & port & " 10.0.0 10.1.0 10.2.0") With {.UseShellExecute = False, .RedirectStandardOutput = True}
         Using tracker As Process = Process.Start(info)
             AddHandler tracker.OutputDataReceived, Sub(s, e)
                                                        SyncLock log
