@@ -81,7 +81,7 @@ Public Class DMX_Output4
                 dmxdsp(i + (16 * o)).BackColor = Color.FromArgb(255, bgv, bgv)
                 ' Level 128 gives 50.196..., and Int keeps 50 in any culture.
                 bgvt = Int(PRINOREN.DMX_Output_Levels(PRINOREN.DMX_CHAN_PATCH(i + (16 * o))) / 255 * 100)
-                dmxdsp(i + (16 * o)).Text = bgvt.Split(".")(0)
+                dmxdsp(i + (16 * o)).Text = bgvt
 
             Next
         Next

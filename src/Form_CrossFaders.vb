@@ -255,7 +255,6 @@ Public Class Form_CrossFaders
         ' For example, 128 gives 50.19..., and Int keeps 50 in any culture, so the percentage is
         ' truncated rather than rounded.
         Chantxt100(actualchan).Text = Int(dmxlvl / 255 * 100)
-        Chantxt100(actualchan).Text = Chantxt100(actualchan).Text.Split("."c)(0)
 
     End Sub
 
