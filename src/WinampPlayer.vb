@@ -222,7 +222,7 @@ Public Class WinampPlayer
     ''' Runs from the constructor. It fills the command table and sets the default class name and a
     ''' visible window before any other member is used. Errors here are swallowed.
     ''' </summary>
-    Private Sub Class_Initialize_Renamed()
+    Private Sub Class_Initialize()
         On Error GoTo ErrorHandler
         mvarLastAction = "" ' Reset ! ( Next call will then be "openWinamp" !)
         Init_WAConstStrStr()
@@ -236,9 +236,9 @@ ErrorHandler:
     End Sub
     Public Sub New()
         MyBase.New()
-        Class_Initialize_Renamed()
+        Class_Initialize()
     End Sub
-    Private Sub Class_Terminate_Renamed()
+    Private Sub Class_Terminate()
         On Error GoTo ErrorHandler
 
 ExitSub:
@@ -269,7 +269,7 @@ ErrorHandler:
 ExitProperty:
             Exit Property
 ErrorHandler:
-            modPublicDeclares.RaiseError(9999, "WinampPlayer:AppState Property Get", Nothing)
+            modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:AppState Property Get", Nothing)
             Resume ExitProperty
         End Get
     End Property
@@ -281,7 +281,7 @@ ErrorHandler:
 ExitProperty:
             Exit Property
 ErrorHandler:
-            modPublicDeclares.RaiseError(9999, "WinampPlayer:VersionString Property Get", Nothing)
+            modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:VersionString Property Get", Nothing)
             Resume ExitProperty
         End Get
     End Property
@@ -293,7 +293,7 @@ ErrorHandler:
 ExitProperty:
             Exit Property
 ErrorHandler:
-            modPublicDeclares.RaiseError(9999, "WinampPlayer:VersionMajor Property Get", Nothing)
+            modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:VersionMajor Property Get", Nothing)
             Resume ExitProperty
         End Get
     End Property
@@ -305,7 +305,7 @@ ErrorHandler:
 ExitProperty:
             Exit Property
 ErrorHandler:
-            modPublicDeclares.RaiseError(9999, "WinampPlayer:VersionMinor Property Get", Nothing)
+            modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:VersionMinor Property Get", Nothing)
             Resume ExitProperty
         End Get
     End Property
@@ -324,7 +324,7 @@ ErrorHandler:
 ExitProperty:
             Exit Property
 ErrorHandler:
-            modPublicDeclares.RaiseError(9999, "WinampPlayer:PID Property Get", Nothing)
+            modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:PID Property Get", Nothing)
             Resume ExitProperty
         End Get
     End Property
@@ -354,7 +354,7 @@ ErrorHandler:
 ExitProperty:
             Exit Property
 ErrorHandler:
-            modPublicDeclares.RaiseError(9999, "WinampPlayer:isRunning Property Get", Nothing)
+            modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:isRunning Property Get", Nothing)
             Resume ExitProperty
         End Get
     End Property ' check if winamp is running
@@ -403,10 +403,10 @@ ExitFunction:
         mvarLastAction = "openWinamp"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:openWinamp Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:openWinamp Method", Nothing)
         Resume ExitFunction
     End Function
-    Public Function closeWinamp(Optional ByVal Kill_Renamed As Boolean = False) As Boolean
+    Public Function closeWinamp(Optional ByVal KillProcessToo As Boolean = False) As Boolean
         On Error GoTo ErrorHandler
         If Not isRunning Then
             closeWinamp = True
@@ -416,7 +416,7 @@ ErrorHandler:
         sm_L(40001)
         ' mvarPID was refreshed by the isRunning call at the start, so the process killed is the
         ' one that owned the window then. It is killed only after the close command has returned.
-        If Kill_Renamed Then KillProcess(mvarPID)
+        If KillProcessToo Then KillProcess(mvarPID)
         ' Returns True only when isRunning reports False afterwards.
         If Not isRunning Then
             closeWinamp = True
@@ -425,7 +425,7 @@ ExitFunction:
         mvarLastAction = "closeWinamp"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:closeWinamp Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:closeWinamp Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function restartWinamp(Optional ByRef currentTrackNumber As Short = 0) As Boolean
@@ -446,7 +446,7 @@ ExitFunction:
         mvarLastAction = "restartWinamp"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:restartWinamp Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:restartWinamp Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function pause_(Optional ByRef currentTrackNumber As Short = 0) As Boolean
@@ -466,7 +466,7 @@ ExitFunction:
         mvarLastAction = "pause"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:pause_ Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:pause_ Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function unpause_(Optional ByRef currentTrackNumber As Short = 0) As Boolean
@@ -485,7 +485,7 @@ ExitFunction:
         mvarLastAction = "unpause"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:unpause_ Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:unpause_ Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function pause_toggle_(Optional ByRef currentTrackNumber As Short = 0) As Boolean
@@ -502,7 +502,7 @@ ExitFunction:
         mvarLastAction = "pause"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:pause_toggle_ Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:pause_toggle_ Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function FF5sec_() As Boolean
@@ -516,7 +516,7 @@ ExitFunction:
         mvarLastAction = "FF5sec"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:FF5sec_ Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:FF5sec_ Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function RW5sec_() As Boolean
@@ -529,7 +529,7 @@ ExitFunction:
         mvarLastAction = "RW5sec"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:RW5sec_ Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:RW5sec_ Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function play_(Optional ByRef currentTrackNumber As Short = 0) As Boolean
@@ -548,7 +548,7 @@ ExitFunction:
         mvarLastAction = "play"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:play_ Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:play_ Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function stop_(Optional ByRef currentTrackNumber As Short = 0) As Boolean
@@ -567,7 +567,7 @@ ExitFunction:
         mvarLastAction = "stop"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:stop_ Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:stop_ Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function next_(Optional ByRef currentTrackNumber As Short = 0) As Boolean
@@ -586,7 +586,7 @@ ExitFunction:
         mvarLastAction = "next"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:play_ Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:play_ Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function previous_(Optional ByRef currentTrackNumber As Short = 0) As Boolean
@@ -604,7 +604,7 @@ ExitFunction:
         mvarLastAction = "previous"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:play_ Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:play_ Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function shuffle_on(ByRef YES As Boolean) As Boolean
@@ -622,7 +622,7 @@ ExitFunction:
         mvarLastAction = "shuffle_on " & IIf(YES, "yes", "no")
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:shuffle_on Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:shuffle_on Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function repeat_on(ByRef YES As Boolean) As Boolean
@@ -640,7 +640,7 @@ ExitFunction:
         mvarLastAction = "repeat_on " & IIf(YES, "yes", "no")
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:repeat_on Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:repeat_on Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function Volume(ByVal value As Short) As Boolean
@@ -653,7 +653,7 @@ ExitFunction:
         mvarLastAction = "Volume " & CStr(value)
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:Volume Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:Volume Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function Panning(ByVal value As Short) As Boolean
@@ -666,7 +666,7 @@ ExitFunction:
         mvarLastAction = "Panning " & CStr(value)
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:Panning Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:Panning Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function gotoTrackNumber(ByVal value As Short, Optional ByRef PlayIt As Boolean = True) As Boolean
@@ -682,7 +682,7 @@ ExitFunction:
         mvarLastAction = "gotoTrackNumber " & CStr(value) & IIf(PlayIt, " and play it", "")
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:gotoTrackNumber Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:gotoTrackNumber Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function Playlistfile_load(ByVal Path2Playlistfile As String) As Boolean
@@ -705,7 +705,7 @@ ExitFunction:
         mvarLastAction = "Playlistfile_load " & Path2Playlistfile
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:Playlistfile_load Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:Playlistfile_load Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function Musicfile_load(ByVal Path2Musicfile As String) As Boolean
@@ -717,7 +717,7 @@ ExitFunction:
         mvarLastAction = "Musicfile_load " & Path2Musicfile
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:Musicfile_load Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:Musicfile_load Method", Nothing)
         Resume ExitFunction
     End Function
     Public Sub Playlistfile_enqueue(ByVal Path2Playlistfile As String)
@@ -739,7 +739,7 @@ ExitFunction:
         mvarLastAction = "Playlistfile_enqueue " & Path2Playlistfile
         Exit Sub
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:Playlistfile_enqueue Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:Playlistfile_enqueue Method", Nothing)
         Resume ExitFunction
     End Sub
     Public Function clear_WA_Playlist() As Boolean
@@ -752,7 +752,7 @@ ExitFunction:
         mvarLastAction = "clear_WA_Playlist"
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:clear_WA_Playlist Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:clear_WA_Playlist Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function get_INFO() As String()
@@ -794,7 +794,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:get_INFO Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:get_INFO Method", Nothing)
         Resume ExitFunction
     End Function
     Public Function get_InfoNames() As String()
@@ -812,7 +812,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "WinampPlayer:get_InfoNames Method", Nothing)
+        modPublicDeclares.RaiseError(MyUnhandledError, "WinampPlayer:get_InfoNames Method", Nothing)
         Resume ExitFunction
     End Function
 
@@ -1105,7 +1105,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "ConvSecToTime", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "ConvSecToTime", Err)
         Resume ExitFunction
     End Function
     Private Function ConvTimeToSec(ByVal value As String) As Short
@@ -1118,7 +1118,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "ConvTimeToSec", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "ConvTimeToSec", Err)
         Resume ExitFunction
     End Function
     Private Function ReplaceStr(ByVal InString As String, ByVal findThis As String, ByVal replaceWith As String) As String
@@ -1144,7 +1144,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "ReplaceStr", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "ReplaceStr", Err)
         Resume ExitFunction
     End Function
     Private Function ClearAsciiStr(ByVal StrToClear As String, Optional ByVal ReplaceWithStr As String = " ") As String
@@ -1168,7 +1168,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "ClearAsciiStr", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "ClearAsciiStr", Err)
         Resume ExitFunction
     End Function
     Private Function SaveTextToFile(ByRef FName As String, ByRef txt As String, Optional ByVal Append As Boolean = False)
@@ -1187,7 +1187,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "SaveTextToFile", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "SaveTextToFile", Err)
         Resume ExitFunction
     End Function
     Private Function GetTextFromFile(ByRef FName As String) As String
@@ -1208,7 +1208,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "GetTextFromFile", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "GetTextFromFile", Err)
         Resume ExitFunction
     End Function
     Private Function in_array(ByVal s As String, ByRef strArray As Object) As Boolean
@@ -1226,7 +1226,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "in_array", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "in_array", Err)
         Resume ExitFunction
     End Function
     Private Function hn_FileExists(ByVal FullpathFilename As String, Optional ByRef DirAttr As Integer = 1) As Boolean
@@ -1244,7 +1244,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "hn_FileExists", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "hn_FileExists", Err)
         Resume ExitFunction
     End Function
     Private Function hn_KillFile(ByVal FullpathFilename As String) As Boolean
@@ -1258,7 +1258,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "hn_KillFile", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "hn_KillFile", Err)
         Resume ExitFunction
     End Function
     ''' <summary>
@@ -1329,7 +1329,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "hn_CalculateUplinks", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "hn_CalculateUplinks", Err)
         Resume ExitFunction
 
 BadExit:
@@ -1355,7 +1355,7 @@ BadExit:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "hn_BuildFolderStr", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "hn_BuildFolderStr", Err)
         Resume ExitFunction
     End Function
     Private Function hn_SplitPathStr(ByVal TheLongDirName As String) As PathStrObj
@@ -1405,7 +1405,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "hn_SplitPathStr", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "hn_SplitPathStr", Err)
         Resume ExitFunction
     End Function
     ''' <summary>
@@ -1462,7 +1462,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "hn_FileStrObject", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "hn_FileStrObject", Err)
         Resume ExitFunction
     End Function
     Private Function Shell_open(ByVal ExeFullPath As String, Optional ByRef SetWindowStyle As ShellWindowStyle = ShellWindowStyle.vbNormalFocus) As Boolean
@@ -1487,7 +1487,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "Shell_open", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "Shell_open", Err)
         Resume ExitFunction
     End Function
     Private Function ShellAndWait(ByVal ExeFullPath As String, Optional ByRef TimeOutValue As Integer = 0, Optional ByRef SetWindowStyle As ShellWindowStyle = ShellWindowStyle.vbNormalFocus) As Boolean
@@ -1544,7 +1544,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "ShellAndWait", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "ShellAndWait", Err)
         Resume ExitFunction
     End Function
     ''' <summary>
@@ -1581,7 +1581,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "Shell2hWnd", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "Shell2hWnd", Err)
         Resume ExitFunction
     End Function
     ''' <summary>
@@ -1650,7 +1650,7 @@ ExitFunction:
 
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "IsEXERunning", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "IsEXERunning", Err)
         Resume ExitFunction
     End Function
     Private Function GetWindowTaskID(ByRef hwnd As Integer) As Integer
@@ -1664,7 +1664,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "GetWindowTaskID", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "GetWindowTaskID", Err)
         Resume ExitFunction
     End Function
     Private Function GetWindowTitle(ByRef hwnd As Integer) As String
@@ -1680,7 +1680,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "GetWindowTitle", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "GetWindowTitle", Err)
         Resume ExitFunction
     End Function
     Private Function GetWinHandleByName(ByRef WinName As String) As Integer
@@ -1689,7 +1689,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "GetWinHandleByName", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "GetWinHandleByName", Err)
         Resume ExitFunction
     End Function
     ''' <summary>
@@ -1707,7 +1707,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "KillProcess", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "KillProcess", Err)
         Resume ExitFunction
     End Function
     ''' <summary>
@@ -1746,7 +1746,7 @@ ErrorHandler:
 ExitFunction:
         Exit Function
 ErrorHandler:
-        modPublicDeclares.RaiseError(9999, "ReadFileTime", Err)
+        modPublicDeclares.RaiseError(MyUnhandledError, "ReadFileTime", Err)
         Resume ExitFunction
     End Function
 End Class

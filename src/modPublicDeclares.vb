@@ -6,7 +6,7 @@ Module modPublicDeclares
     ''' Only Source is logged, under the fixed form name "winampmore" and function "R.E.", and the
     ''' error window is shown.
     ''' </summary>
-    Public Sub RaiseError(ByRef ErrorNumber As Integer, ByRef Source As String, Optional ByRef Err_Renamed As ErrObject = Nothing)
+    Public Sub RaiseError(ByRef ErrorNumber As Integer, ByRef Source As String, Optional ByRef ErrorObject As ErrObject = Nothing)
 
         Call Log_Error(Source, "winampmore", "R.E.")
 
