@@ -23,7 +23,7 @@ Public Class Form_FXRunners
     ''' 0 means the next tap is a first tap; 1 means a start time is held and the next tap ends the
     ''' measurement.
     ''' </summary>
-    Private bpmmode As Short = 0#
+    Private bpmmode As Short = 0
 
     Public Sub New()
         MyBase.New()

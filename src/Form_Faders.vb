@@ -95,7 +95,7 @@ Public Class Form_Faders
 
             Chanlbl(ChanCount) = New TextBox
             With Chanlbl(ChanCount)
-                .BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+                .BackColor = System.Drawing.Color.FromArgb(192, 255, 255)
                 .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 .Font = New System.Drawing.Font("Arial Narrow", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                 .Location = New System.Drawing.Point(8, 16)
@@ -195,7 +195,7 @@ Public Class Form_Faders
 
             SChanlbl(num) = New TextBox
             With SChanlbl(num)
-                .BackColor = System.Drawing.Color.FromArgb(CType(CType(192, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer))
+                .BackColor = System.Drawing.Color.FromArgb(192, 255, 255)
                 .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 .Font = New System.Drawing.Font("Arial Narrow", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                 .Location = New System.Drawing.Point(8, 6)
@@ -266,8 +266,8 @@ Public Class Form_Faders
         SChanlbl(1).Text = "GRAND"
 
         'send colors
-        SChanlbl(0).BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(255, Byte), CType(0, Byte))
-        SChanlbl(1).BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(128, Byte), CType(0, Byte))
+        SChanlbl(0).BackColor = System.Drawing.Color.FromArgb(255, 255, 0)
+        SChanlbl(1).BackColor = System.Drawing.Color.FromArgb(255, 128, 0)
 
         'send RO
         SChanlbl(0).ReadOnly = True
@@ -280,7 +280,7 @@ Public Class Form_Faders
         SChanMAPlbl(0).Dispose()
         SChanMAPlbl(1).Dispose()
 
-        SChanFader(1).BackColor = System.Drawing.Color.FromArgb(CType(255, Byte), CType(192, Byte), CType(128, Byte))
+        SChanFader(1).BackColor = System.Drawing.Color.FromArgb(255, 192, 128)
         SChanFader(1).BringToFront()
 
     End Sub

@@ -189,12 +189,11 @@ Public Class JS_Network
         Dim UDPclient As New UdpClient()
         Dim UDP1SendData() As Byte = New Byte() {}
         Dim clientport As Integer
-        Dim a As Integer
         Try
             clientport = clientIPports.Item(remoteip)
             UDPclient.Connect(IPAddress.Parse(remoteip), clientport)
             UDP1SendData = System.Text.Encoding.ASCII.GetBytes("SERVER.PING.ACK" & "$" & Version & ChrW(13))
-            a = UDPclient.Send(UDP1SendData, UDP1SendData.Length)
+            UDPclient.Send(UDP1SendData, UDP1SendData.Length)
 
         Catch excp As Exception
             MsgBox(excp.Message)
@@ -206,12 +205,11 @@ Public Class JS_Network
         Dim UDPclient As New UdpClient()
         Dim UDP1SendData() As Byte = New Byte() {}
         Dim clientport As Integer
-        Dim a As Integer
         Try
             clientport = clientIPports.Item(remoteip)
             UDPclient.Connect(IPAddress.Parse(remoteip), clientport)
             UDP1SendData = System.Text.Encoding.ASCII.GetBytes("Lights" & "$" & Version & "@" & PRINOREN.MY_Lights.SerializeToXmlString(PRINOREN.MY_Lights) & ChrW(13))
-            a = UDPclient.Send(UDP1SendData, UDP1SendData.Length)
+            UDPclient.Send(UDP1SendData, UDP1SendData.Length)
 
         Catch excp As Exception
             MsgBox(excp.Message)
@@ -224,13 +222,12 @@ Public Class JS_Network
         Dim UDPclient As New UdpClient()
         Dim UDP1SendData() As Byte = New Byte() {}
         Dim clientport As Integer
-        Dim a As Integer
         Try
             clientport = clientIPports.Item(remoteip)
             UDPclient.Connect(IPAddress.Parse(remoteip), clientport)
             PRINOREN.MY_Captions.FillCaps()
             UDP1SendData = System.Text.Encoding.ASCII.GetBytes("Captions" & "$" & Version & "@" & PRINOREN.MY_Captions.SerializeToXmlString(PRINOREN.MY_Captions) & ChrW(13))
-            a = UDPclient.Send(UDP1SendData, UDP1SendData.Length)
+            UDPclient.Send(UDP1SendData, UDP1SendData.Length)
 
         Catch excp As Exception
             MsgBox(excp.Message)
@@ -243,13 +240,12 @@ Public Class JS_Network
         Dim UDPclient As New UdpClient()
         Dim UDP1SendData() As Byte = New Byte() {}
         Dim clientport As Integer
-        Dim a As Integer
 
         Try
             clientport = clientIPports.Item(remoteip)
             UDPclient.Connect(IPAddress.Parse(remoteip), clientport)
             UDP1SendData = System.Text.Encoding.ASCII.GetBytes("VersionMissmatch" & "$" & Version & ChrW(13))
-            a = UDPclient.Send(UDP1SendData, UDP1SendData.Length)
+            UDPclient.Send(UDP1SendData, UDP1SendData.Length)
 
         Catch excp As Exception
             MsgBox(excp.Message)
@@ -261,7 +257,6 @@ Public Class JS_Network
         Dim UDPclient As New UdpClient()
         Dim UDP1SendData() As Byte = New Byte() {}
         Dim clientport As Integer
-        Dim a As Integer
 
         Try
             clientport = clientIPports.Item(remoteip) 'find port for IP in Ports list
@@ -289,7 +284,7 @@ Public Class JS_Network
             For i As Integer = 18 To 529
                 Data(i) = PRINOREN.DMX_Output_Levels(i - 17)
             Next
-            a = UDPclient.Send(Data, Data.Length)
+            UDPclient.Send(Data, Data.Length)
 
 
         Catch excp As Exception
@@ -302,12 +297,11 @@ Public Class JS_Network
         Dim UDPclient As New UdpClient()
         Dim UDP1SendData() As Byte = New Byte() {}
         Dim clientport As Integer
-        Dim a As Integer
         Try
             clientport = clientIPports.Item(remoteip) 'find port for IP in Ports list
             UDPclient.Connect(IPAddress.Parse(remoteip), clientport)
             UDP1SendData = System.Text.Encoding.ASCII.GetBytes("FileExist" & "$" & CStr(flag) & "@" & parm2 & "@" & filename & ChrW(13))
-            a = UDPclient.Send(UDP1SendData, UDP1SendData.Length)
+            UDPclient.Send(UDP1SendData, UDP1SendData.Length)
 
         Catch excp As Exception
             MsgBox(excp.Message)

@@ -88,8 +88,7 @@ Public Class JS_Settings_Parser
    ' loop instead of letting it spin.
    If oldsize = input_settings_string.Length Then  'Protect against error in data string
 
-    Dim ostring As String = "Endless Loop detected, and stoped, during load"
-    Log_Error(ostring, "JS_Settings_Parser", "Main", False)
+    Log_Error("Endless Loop detected, and stoped, during load", "JS_Settings_Parser", "Main", False)
     Exit While
    Else
     oldsize = input_settings_string.Length
@@ -318,8 +317,7 @@ Public Class JS_Settings_Parser
    input_settings_string = input_settings_string.Remove(0, input_settings_string.IndexOf(ParsedData.Parse_Line_Terminator) + 1)
    If oldsize = input_settings_string.Length Then  'Protect against error in data string
 
-    Dim ostring As String = "Endless Loop detected, and stoped, during load"
-    Log_Error(ostring, "JS_Settings_Parser", "Main_startup", True)
+    Log_Error("Endless Loop detected, and stoped, during load", "JS_Settings_Parser", "Main_startup", True)
     Exit While
    Else
     oldsize = input_settings_string.Length

@@ -9,12 +9,11 @@ Public Class J_Softpatch
     End Sub
 
     Private Sub JS_init(ByVal N_X As Byte, ByVal N_Y As Byte)
-        Dim k As Integer = 0
-        Dim id As Global.System.Int16
+        Dim id As Short
 
         ' i picks the column and y the row, so the load call gives 7 columns of 16; id runs 1 to
         ' 112 and index 0 stays unused.
-        For i As Int16 = k To N_Y - 1
+        For i As Int16 = 0 To N_Y - 1
             For y As Int16 = 0 To N_X - 1
                 id += 1
                 chanmaplbl(id) = New Label

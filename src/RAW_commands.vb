@@ -27,9 +27,9 @@ Public Class RAW_commands
 
 
             If check_percent.Checked Then
-                ListBox1.Items.Add(CInt(channel) & "<=" & setpointORG & "%")
+                ListBox1.Items.Add(channel & "<=" & setpointORG & "%")
             Else
-                ListBox1.Items.Add(CInt(channel) & "<=" & setpoint)
+                ListBox1.Items.Add(channel & "<=" & setpoint)
             End If
 
 

@@ -191,8 +191,7 @@ ErrHandler:
             s.Flush()
             s.Close()
         Catch ex As Exception
-            Dim y As String = ex.ToString
-            Log_Error(y, "_Shared", "SAVE_SETTINGS_FILE")
+            Log_Error(ex.ToString, "_Shared", "SAVE_SETTINGS_FILE")
             MsgBox("Save failed")
             ' Finally still runs, and "Save Complete" appears only when nothing threw.
             Exit Sub
@@ -234,8 +233,7 @@ ErrHandler:
             JS_SettingsFile.fill_setting_to_app(PRINOREN)
 
         Catch ex As Exception
-            Dim y As String = ex.Message
-            Log_Error(y, "_Shared", "LOAD_SETTINGS_FILE")
+            Log_Error(ex.Message, "_Shared", "LOAD_SETTINGS_FILE")
             MsgBox("Error Reading Settings File.")
         Finally
             If Not debugstring = "" Then
@@ -254,8 +252,7 @@ ErrHandler:
             End If
             Return False
         Catch ex As Exception
-            Dim y As String = ex.Message
-            Log_Error(y, "_Shared", "Check_if_file_exists")
+            Log_Error(ex.Message, "_Shared", "Check_if_file_exists")
         End Try
     End Function
 
@@ -279,8 +276,7 @@ ErrHandler:
             s.Close()
 
         Catch ex As Exception
-            Dim y As String = ex.Message
-            Log_Error(y, "_Shared", "SAVE_SCENE_CUE_FILE")
+            Log_Error(ex.Message, "_Shared", "SAVE_SCENE_CUE_FILE")
             MsgBox("Save failed")
         End Try
     End Sub
@@ -315,8 +311,7 @@ ErrHandler:
                 If ignore_error Then
                     Return False
                 End If
-                Dim y As String = ex.Message
-                Log_Error(y, "_Shared", "LOAD_SCENE_FILE")
+                Log_Error(ex.Message, "_Shared", "LOAD_SCENE_FILE")
                 MsgBox("Load Scene Failed")
             End Try
         Finally
@@ -341,8 +336,7 @@ ErrHandler:
             s.Close()
 
         Catch ex As Exception
-            Dim y As String = ex.Message
-            Log_Error(y, "_Shared", "SAVE_SCENE_CUE_FILE_Direct")
+            Log_Error(ex.Message, "_Shared", "SAVE_SCENE_CUE_FILE_Direct")
             MsgBox("Save failed")
         End Try
     End Sub
@@ -353,8 +347,7 @@ ErrHandler:
             End If
             Return System.IO.File.Exists(System.IO.Path.Combine(SHOWFOLDER, filename))
         Catch ex As Exception
-            Dim y As String = ex.Message
-            Log_Error(y, "_Shared", "Check_file_exists_JS")
+            Log_Error(ex.Message, "_Shared", "Check_file_exists_JS")
         End Try
         Return False
     End Function
@@ -370,8 +363,7 @@ ErrHandler:
             s.Flush()
             s.Close()
         Catch ex As Exception
-            Dim y As String = ex.Message
-            Log_Error(y, "_Shared", "SAVE_Lights_tofile")
+            Log_Error(ex.Message, "_Shared", "SAVE_Lights_tofile")
             Return "Save Failed"
         End Try
         Return "Save Complete"
@@ -396,8 +388,7 @@ ErrHandler:
             s.Close()
 
         Catch ex As Exception
-            Dim y As String = ex.Message
-            Log_Error(y, "_Shared", "READ_Lights_fromfile")
+            Log_Error(ex.Message, "_Shared", "READ_Lights_fromfile")
             Return False
         End Try
         Return True
@@ -487,8 +478,7 @@ ErrHandler:
             JS_SettingsFile.fill_startup_setting_to_app()
 
         Catch ex As Exception
-            Dim y As String = ex.Message
-            Log_Error(y, "_Shared", "LOAD_Startup_FILE", True)
+            Log_Error(ex.Message, "_Shared", "LOAD_Startup_FILE", True)
 
         Finally
             If Not debugstring = "" Then
@@ -506,8 +496,7 @@ ErrHandler:
             s.Flush()
             s.Close()
         Catch ex As Exception
-            Dim y As String = ex.Message
-            Log_Error(y, "_Shared", "Write_new_Startup")
+            Log_Error(ex.Message, "_Shared", "Write_new_Startup")
         End Try
     End Sub
 #End Region

@@ -164,16 +164,16 @@ Public Class Tools1
             py = CInt(PVAR(2) + (PVAR(4) * Sin(PVAR(0))) * Cos(PVAR(0)))
         End If
 
-        DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(5)), CInt(CStr(px)), False)
-        DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(6)), CInt(CStr(py)), True)
+        DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(5)), px, False)
+        DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(6)), py, True)
 
         ' When PVAR(9) is True, the second channel pair gets the mirror image, 255 minus the
         ' value.
         If PVAR(9) Then
-            DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(7)), CInt(CStr(255 - px)), False)
-            DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(8)), CInt(CStr(255 - py)), True)
-        Else : DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(7)), CInt(CStr(px)), False)
-            DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(8)), CInt(CStr(py)), True)
+            DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(7)), 255 - px, False)
+            DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(8)), 255 - py, True)
+        Else : DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(7)), px, False)
+            DMXoutput.Set_flashlevelTEST_program(CShort(PVAR(8)), py, True)
         End If
     End Sub
 

@@ -725,7 +725,6 @@ ErrorHandler:
         Select Case hn_FileExists(Path2Playlistfile) AndAlso isRunning
             Case True
                 Dim cds As COPYDATASTRUCT
-                Dim lRet As Integer
                 ' cbData counts the characters plus one for the terminating null. For "C:\a.m3u"
                 ' (8 characters) it is 9.
                 cds.cbData = Len(Path2Playlistfile) + 1
@@ -733,7 +732,7 @@ ErrorHandler:
                 cds.lpData = Path2Playlistfile
                 ' Goes to the handle refreshed by the isRunning check just above. The reply is not
                 ' used.
-                lRet = CopyDataSendMessage(mvarhWnd, WM_COPYDATA, 0, cds)
+                CopyDataSendMessage(mvarhWnd, WM_COPYDATA, 0, cds)
         End Select
 ExitFunction:
         mvarLastAction = "Playlistfile_enqueue " & Path2Playlistfile
@@ -965,7 +964,7 @@ ErrorHandler:
     ' ------------------------------------------------ Private REAL I/O COMMANDS CALLERS -----------------------------------------------------
     Private Function sm_L(ByRef cmd As Integer, Optional ByRef val_ As Integer = 0) As Integer
         '// Benötigte Args: hWnd, Messagewert, Parameter 1, Parameter 2
-        sm_L = CInt(CStr(SendMessage(mvarhWnd, WM_COMMAND, cmd, val_)))
+        sm_L = SendMessage(mvarhWnd, WM_COMMAND, cmd, val_)
     End Function
     ''' <summary>
     ''' sm_S sends WM_USER with the value in wParam and the command in lParam, and returns the reply
@@ -1656,10 +1655,9 @@ ErrorHandler:
     Private Function GetWindowTaskID(ByRef hwnd As Integer) As Integer
         On Error GoTo ErrorHandler
         Dim tId As Integer
-        Dim rc As Integer
         ' The API's return value is the thread ID. The process ID arrives in tId, and that is what
         ' is returned.
-        rc = GetWindowThreadProcessId(hwnd, tId)
+        GetWindowThreadProcessId(hwnd, tId)
         GetWindowTaskID = tId
 ExitFunction:
         Exit Function

@@ -26,13 +26,12 @@ Module artnet
     Sub SEND_DMX3(ByVal ARTNETNODE_IP As String)
         Try
             GLOIP = System.Net.IPAddress.Parse(ARTNETNODE_IP)
-            GLOINTPORT = CInt("6454")
+            GLOINTPORT = 6454
             udpClient.Connect(GLOIP, GLOINTPORT)
 
             ' An upper bound of 529 gives 530 bytes: an 18-byte header followed by 512 channel
             ' levels.
             Dim bytCommand(529) As Byte 'length for artnet packet
-            Dim intBytesSent As Integer
             Dim arb As Integer
 
             'java char arrays are automatically filled up to the declared length with ascii 0
@@ -43,26 +42,26 @@ Module artnet
             bytCommand(4) = AscW("N")
             bytCommand(5) = AscW("e")
             bytCommand(6) = AscW("t")
-            bytCommand(7) = AscW(Chr(0))
-            bytCommand(8) = AscW(Chr(0))
+            bytCommand(7) = 0
+            bytCommand(8) = 0
             ' Byte 9 is the high byte of the little-endian opcode. "P" (0x50) with a zero low byte
             ' makes 0x5000, ArtDmx.
             bytCommand(9) = AscW("P")
-            bytCommand(10) = AscW(Chr(0))
+            bytCommand(10) = 0
             ' Bytes 10 and 11 carry protocol version 14, high byte first.
-            bytCommand(11) = AscW(Chr(14))
-            bytCommand(12) = AscW(Chr(0)) 'sequence
-            bytCommand(13) = AscW(Chr(0)) 'Physical
-            bytCommand(14) = AscW(Chr(0)) 'universe
-            bytCommand(15) = AscW(Chr(0)) 'universe
+            bytCommand(11) = 14
+            bytCommand(12) = 0 'sequence
+            bytCommand(13) = 0 'Physical
+            bytCommand(14) = 0 'universe
+            bytCommand(15) = 0 'universe
             ' Data length 512, high byte first: 2 * 256 + 0.
-            bytCommand(16) = AscW(Chr(2))
-            bytCommand(17) = AscW(Chr(0))
+            bytCommand(16) = 2
+            bytCommand(17) = 0
             ' Channel 1 lands at byte 18 and channel 512 at byte 529.
             For arb = 18 To 529
                 bytCommand(arb) = PRINOREN.DMX_Output_Levels(arb - 17)
             Next
-            intBytesSent = udpClient.Send(bytCommand, bytCommand.Length)
+            udpClient.Send(bytCommand, bytCommand.Length)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -71,12 +70,11 @@ Module artnet
         Try
             ' Broadcast, so every node on the local network sees the poll.
             GLOIP = System.Net.IPAddress.Parse("255.255.255.255")
-            GLOINTPORT = CInt("6454")
+            GLOINTPORT = 6454
             udpClient.Connect(GLOIP, GLOINTPORT)
 
             ' An upper bound of 14 gives 15 bytes, and index 14 is left at zero.
             Dim bytCommand(14) As Byte 'length for artnet packet
-            Dim intBytesSent As Integer
             'java char arrays are automatically filled up to the declared length with ascii 0
             bytCommand(0) = AscW("A")
             bytCommand(1) = AscW("r")
@@ -85,17 +83,17 @@ Module artnet
             bytCommand(4) = AscW("N")
             bytCommand(5) = AscW("e")
             bytCommand(6) = AscW("t")
-            bytCommand(7) = AscW(Chr(0))
-            bytCommand(8) = AscW(Chr(0))
+            bytCommand(7) = 0
+            bytCommand(8) = 0
             ' Opcode high byte 32 (0x2000) marks an ArtPoll.
-            bytCommand(9) = AscW(Chr(32))
-            bytCommand(10) = AscW(Chr(0))
-            bytCommand(11) = AscW(Chr(14))
-            bytCommand(12) = AscW(Chr(3)) 'flags
-            bytCommand(13) = AscW(Chr(0)) 'pisority
+            bytCommand(9) = 32
+            bytCommand(10) = 0
+            bytCommand(11) = 14
+            bytCommand(12) = 3 'flags
+            bytCommand(13) = 0 'pisority
 
 
-            intBytesSent = udpClient.Send(bytCommand, bytCommand.Length)
+            udpClient.Send(bytCommand, bytCommand.Length)
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
@@ -133,8 +131,7 @@ Module artnet
             End If
 
         Catch ex As Exception
-            Dim x As String = ex.Message
-            Log_Error(x, "ARTNET_Module", "UdpListenerARTNET")
+            Log_Error(ex.Message, "ARTNET_Module", "UdpListenerARTNET")
         End Try
     End Sub
 
@@ -163,9 +160,8 @@ Module artnet
             UdpClient_ListenerARTNET_Thread.Start()
         Catch ex As Exception
             ' A port that is already bound is not reported. Any other failure is logged.
-            If ex.Message.ToString <> "Only one usage of each socket address (protocol/network address/port) is normally permitted" Then
-                Dim y As String = ex.Message.ToString
-                Log_Error(y, "ARTNET_Module", "Start_UdpListenerARTNET")
+            If ex.Message <> "Only one usage of each socket address (protocol/network address/port) is normally permitted" Then
+                Log_Error(ex.Message, "ARTNET_Module", "Start_UdpListenerARTNET")
             End If
         End Try
     End Sub

@@ -511,7 +511,7 @@ interface_error:
         If (Mask And Rs232.EventMasks.evRXChar) > 0 Then
             Dim bytes() As Byte = source.InputStream
             For i As Integer = 0 To bytes.Length - 1
-                DMXReciveBUFFER(DMXReciveBUFFERlength) = CByte(bytes(i))
+                DMXReciveBUFFER(DMXReciveBUFFERlength) = bytes(i)
                 ' A frame starts at a 144 or 224 byte. Until then each incoming byte overwrites
                 ' slot 0, so noise before a start byte is discarded. A 127 byte ends the frame,
                 ' and only the first three bytes (start byte, key or control number, value) are
