@@ -24,7 +24,7 @@ Public Class DMX_Output3
         Next
     End Sub
 
-    Private Sub DMX_Output_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DMX_Output3_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' A failing statement here is skipped and loading carries on without notice.
         On Error Resume Next
 

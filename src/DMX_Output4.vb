@@ -28,7 +28,7 @@ Public Class DMX_Output4
         Next
     End Sub
 
-    Private Sub DMX_Output_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub DMX_Output4_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         On Error Resume Next
         Dim i, o As Integer
         Me.Size = New Size(100, 100)

@@ -37,7 +37,7 @@ Public Class Form_CrossFaders
 
     End Sub
 
-    Private Sub Form_Faders_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub Form_CrossFaders_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' FORM SETUP
         Me.Text = "Crossfaders | Master"
@@ -259,19 +259,19 @@ Public Class Form_CrossFaders
     End Sub
 
     Private Sub chanfader_Scroll(ByVal sender As Object, ByVal e As System.EventArgs)
-        Dim webcontrol As System.Windows.Forms.TrackBar = CType(sender, System.Windows.Forms.TrackBar)
+        Dim fader As System.Windows.Forms.TrackBar = CType(sender, System.Windows.Forms.TrackBar)
         ' Tag is 0-based; adding 1 gives the same numbering as the virtual channels.
-        Dim actualchan As Byte = webcontrol.Tag + 1    'Get the fader number
+        Dim actualchan As Byte = fader.Tag + 1    'Get the fader number
 
         If actualchan > EndCount Then
             If actualchan > EndCount + 1 Then
-                PRINOREN.SetGrandMasterlevel_fromGUI(webcontrol.Value)
+                PRINOREN.SetGrandMasterlevel_fromGUI(fader.Value)
             Else
-                PRINOREN.SetScenecrossfadelevel_fromGUI(webcontrol.Value, PRINOREN.DMX_Crossfader_Effect(3), PRINOREN.DMX_Crossfader_Effect(4))
+                PRINOREN.SetScenecrossfadelevel_fromGUI(fader.Value, PRINOREN.DMX_Crossfader_Effect(3), PRINOREN.DMX_Crossfader_Effect(4))
             End If
 
         Else
-            PRINOREN.SetSceneMasterlevel_fromGUI(actualchan, webcontrol.Value)
+            PRINOREN.SetSceneMasterlevel_fromGUI(actualchan, fader.Value)
         End If
 
         ' Redraws at once rather than waiting for the next tick.
@@ -292,8 +292,8 @@ Public Class Form_CrossFaders
                 dmxlvl = 255 - (Y - 13) / (149 - 26) * 255
         End Select
 
-        Dim webcontrol As System.Windows.Forms.TrackBar = CType(sender, System.Windows.Forms.TrackBar)
-        Dim actualchan As Byte = webcontrol.Tag + 1    'Get the fader number
+        Dim fader As System.Windows.Forms.TrackBar = CType(sender, System.Windows.Forms.TrackBar)
+        Dim actualchan As Byte = fader.Tag + 1    'Get the fader number
 
         ' Only scene faders jump to the clicked level. The cross and grand faders change only
         ' through Scroll.
@@ -341,7 +341,7 @@ Public Class Form_CrossFaders
 
 #End Region
 
-    Private Sub Form_Faders_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub Form_CrossFaders_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 
     End Sub
 

@@ -66,10 +66,10 @@ Public Class Form_Faders
         ' The loop below is inclusive, so this turns a count into a last offset. num_channels must
         ' be at least 1.
         num_channels -= 1
-        Dim StartCount As Integer
+        Dim slot As Integer
         ' ChanCount carries over between calls, so a second call adds slots 16 to 31 to the right
         ' of the first 16. The loop variable gives each slot its 36-pixel offset.
-        For StartCount = ChanCount To ChanCount + num_channels
+        For slot = ChanCount To ChanCount + num_channels
 
             ' Caps the faders at 32 slots (0 to 31). Extra iterations are dropped.
             If ChanCount > 31 Then Exit Sub
@@ -78,7 +78,7 @@ Public Class Form_Faders
             With ChanFader(ChanCount)
                 .LargeChange = 1
                 .Location = New System.Drawing.Point(4, 65)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Maximum = 255
                 .Orientation = System.Windows.Forms.Orientation.Vertical
                 .Size = New System.Drawing.Size(42, 150)
@@ -99,7 +99,7 @@ Public Class Form_Faders
                 .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 .Font = New System.Drawing.Font("Arial Narrow", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                 .Location = New System.Drawing.Point(8, 16)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .MaxLength = 15
                 .Size = New System.Drawing.Size(36, 20)
                 .TabStop = False
@@ -113,7 +113,7 @@ Public Class Form_Faders
             With Chantxt255(ChanCount)
                 .Font = New System.Drawing.Font("Microsoft Sans Serif", 7.0!)
                 .Location = New System.Drawing.Point(20, 36)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Size = New System.Drawing.Size(24, 11)
                 .TextAlign = System.Drawing.ContentAlignment.TopLeft
                 .Text = "255"
@@ -126,7 +126,7 @@ Public Class Form_Faders
                 .BackColor = System.Drawing.SystemColors.ControlDark
                 .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 .Location = New System.Drawing.Point(12, 49)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Size = New System.Drawing.Size(25, 16)
                 .TextAlign = System.Drawing.ContentAlignment.TopLeft
                 .Text = "100"
@@ -138,7 +138,7 @@ Public Class Form_Faders
             With ChanMAPlbl(ChanCount)
                 .Font = New System.Drawing.Font("Arial Narrow", 6.0!)
                 .Location = New System.Drawing.Point(16, 214)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Size = New System.Drawing.Size(17, 13)
                 .TabIndex = 110
                 .Text = "512"
@@ -151,7 +151,7 @@ Public Class Form_Faders
             ChanBtn(ChanCount) = New Button
             With ChanBtn(ChanCount)
                 .Location = New System.Drawing.Point(8, 228)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Size = New System.Drawing.Size(32, 20)
                 .TabIndex = ChanCount
                 .Text = ChanCount + 1
@@ -173,14 +173,14 @@ Public Class Form_Faders
 
     Private Sub JS_init_master()
         Dim num As Byte = 0
-        Dim StartCount As Integer
-        For StartCount = 0 To 1
+        Dim slot As Integer
+        For slot = 0 To 1
 
             SChanFader(num) = New TrackBar
             With SChanFader(num)
                 .LargeChange = 1
                 .Location = New System.Drawing.Point(4, 55)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Maximum = 255
                 .Orientation = System.Windows.Forms.Orientation.Vertical
                 .Size = New System.Drawing.Size(42, 150)
@@ -199,7 +199,7 @@ Public Class Form_Faders
                 .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 .Font = New System.Drawing.Font("Arial Narrow", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
                 .Location = New System.Drawing.Point(8, 6)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .MaxLength = 15
                 .Size = New System.Drawing.Size(36, 20)
                 .TabStop = False
@@ -212,7 +212,7 @@ Public Class Form_Faders
             With SChantxt255(num)
                 .Font = New System.Drawing.Font("Microsoft Sans Serif", 7.0!)
                 .Location = New System.Drawing.Point(20, 26)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Size = New System.Drawing.Size(24, 11)
                 .TextAlign = System.Drawing.ContentAlignment.TopLeft
                 .Text = "255"
@@ -225,7 +225,7 @@ Public Class Form_Faders
                 .BackColor = System.Drawing.SystemColors.ControlDark
                 .BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
                 .Location = New System.Drawing.Point(12, 39)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Size = New System.Drawing.Size(25, 16)
                 .TextAlign = System.Drawing.ContentAlignment.TopLeft
                 .Text = "100"
@@ -237,7 +237,7 @@ Public Class Form_Faders
             With SChanMAPlbl(num)
                 .Font = New System.Drawing.Font("Arial Narrow", 6.0!)
                 .Location = New System.Drawing.Point(16, 202)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Size = New System.Drawing.Size(17, 13)
                 .TabIndex = 110
                 .Text = "512"
@@ -250,7 +250,7 @@ Public Class Form_Faders
             SChanBtn(num) = New Button
             With SChanBtn(num)
                 .Location = New System.Drawing.Point(8, 218)
-                .Left += StartCount * 36
+                .Left += slot * 36
                 .Size = New System.Drawing.Size(32, 20)
                 .TabIndex = num
                 .Text = num + 1
@@ -301,10 +301,10 @@ Public Class Form_Faders
 
     Private Sub Timer_reload()
 
-        Dim StartCount As Integer
-        For StartCount = 0 To ChanCount - 1
+        Dim slot As Integer
+        For slot = 0 To ChanCount - 1
             ' Slots past EndCount are passed too, but Fader_gui_refresh1 ignores them.
-            Fader_gui_refresh1(CType(StartCount + Me.StartCount, Int16))
+            Fader_gui_refresh1(CType(slot + Me.StartCount, Int16))
         Next
         Masterlevel_gui_refresh()
         Gui_blackoutbtn_refresh()
@@ -337,12 +337,12 @@ Public Class Form_Faders
         If ChanCount = 0 Then Exit Sub
 
         Dim ChanStart As Int16 = Me.StartCount
-        Dim StartCount As Byte
-        For StartCount = 0 To EndCount - 1
+        Dim slot As Byte
+        For slot = 0 To EndCount - 1
             ' Buttons and captions show the soft channel of each slot, so they must be redone
             ' whenever StartCount changes.
-            ChanBtn(StartCount).Text = ChanStart + StartCount
-            Chanlbl(StartCount).Text = PRINOREN.S_captions(ChanStart + StartCount)
+            ChanBtn(slot).Text = ChanStart + slot
+            Chanlbl(slot).Text = PRINOREN.S_captions(ChanStart + slot)
         Next
 
     End Sub

@@ -164,8 +164,8 @@ Public Class JS_MAIN
     End Sub
 
     Private Sub MenuItem22_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem22.Click
-        Dim lol As New form_about
-        lol.Show()
+        Dim about As New form_about
+        about.Show()
     End Sub
 
     ''' <summary>
@@ -230,13 +230,13 @@ Public Class JS_MAIN
     Private Sub MenuItem29_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem29.Click
         ' do scene
         Try
-            Dim LOLFORM As Form_Faders
-            LOLFORM = New Form_Faders
-            LOLFORM.setThisSceneIndex(1)
-            LOLFORM.Show()
+            Dim faders As Form_Faders
+            faders = New Form_Faders
+            faders.setThisSceneIndex(1)
+            faders.Show()
 
-        Catch hg As Exception
-            Log_Error(hg.Message, "JS_MAIN", "MI29.Fader Scene A")
+        Catch ex As Exception
+            Log_Error(ex.Message, "JS_MAIN", "MI29.Fader Scene A")
         End Try
 
     End Sub
@@ -244,26 +244,26 @@ Public Class JS_MAIN
     Private Sub MenuItem30_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem30.Click
         ' do scene
         Try
-            Dim LOLFORM As Form_Faders
-            LOLFORM = New Form_Faders
-            LOLFORM.setThisSceneIndex(2)
-            LOLFORM.Show()
+            Dim faders As Form_Faders
+            faders = New Form_Faders
+            faders.setThisSceneIndex(2)
+            faders.Show()
 
-        Catch hg As Exception
-            Log_Error(hg.Message, "JS_MAIN", "MI30.Fader Scene B")
+        Catch ex As Exception
+            Log_Error(ex.Message, "JS_MAIN", "MI30.Fader Scene B")
         End Try
     End Sub
 
     Private Sub MenuItem31_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem31.Click
         ' do scene
         Try
-            Dim LOLFORM As Form_Faders
-            LOLFORM = New Form_Faders
-            LOLFORM.setThisSceneIndex(3)
-            LOLFORM.Show()
+            Dim faders As Form_Faders
+            faders = New Form_Faders
+            faders.setThisSceneIndex(3)
+            faders.Show()
 
-        Catch hg As Exception
-            Log_Error(hg.Message, "JS_MAIN", "MI31.Fader Scene C")
+        Catch ex As Exception
+            Log_Error(ex.Message, "JS_MAIN", "MI31.Fader Scene C")
         End Try
     End Sub
 
@@ -278,10 +278,10 @@ Public Class JS_MAIN
         'here we will start up our program and do any needed task.
         Try
             LOAD_Lights_fromfile()
-            Dim LOLFORM As Form_Faders
-            LOLFORM = New Form_Faders
-            LOLFORM.setThisSceneIndex(1)
-            LOLFORM.Show()
+            Dim faders As Form_Faders
+            faders = New Form_Faders
+            faders.setThisSceneIndex(1)
+            faders.Show()
 
             'open our errors log
             If (FRM_Errors_started) = False Then
@@ -292,8 +292,8 @@ Public Class JS_MAIN
                 Log_Error("Found Startup Error", "JS_MAIN", "T1_TCK")
             End If
 
-        Catch hg As Exception
-            Log_Error(hg.Message, "JS_MAIN", "T1_TCK")
+        Catch ex As Exception
+            Log_Error(ex.Message, "JS_MAIN", "T1_TCK")
         End Try
 
         'start UDP watcher
@@ -469,11 +469,11 @@ Public Class JS_MAIN
     Private Sub MenuItem38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem38.Click
         'open our crossfades
         Try
-            Dim lolformCROSSFADE As New Form_CrossFaders
-            lolformCROSSFADE.Show()
+            Dim crossfaders As New Form_CrossFaders
+            crossfaders.Show()
 
-        Catch hg As Exception
-            Log_Error(hg.Message, "JS_MAIN", "MI38.Frm_crossfaders")
+        Catch ex As Exception
+            Log_Error(ex.Message, "JS_MAIN", "MI38.Frm_crossfaders")
         End Try
 
     End Sub
@@ -522,8 +522,8 @@ Public Class JS_MAIN
     End Sub
 
     Private Sub MenuItem40_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem40.Click
-        Dim ZOMBIE As Object = New Macro_Cues
-        ZOMBIE.Show()
+        Dim macros As New Macro_Cues
+        macros.Show()
 
     End Sub
 
@@ -533,7 +533,7 @@ Public Class JS_MAIN
         Try
             FRM_Network.Show()
             FRM_Network.Select()
-        Catch hg As Exception
+        Catch ex As Exception
             FRM_Network = New JS_Network
             FRM_Network.Show()
             FRM_Network.Select()

@@ -29,7 +29,7 @@ Public Class Show_Player
     End Sub
 
 
-    Private Sub TreeView1_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles Tree_Cues.AfterSelect
+    Private Sub Tree_Cues_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles Tree_Cues.AfterSelect
 
     End Sub
 

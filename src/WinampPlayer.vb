@@ -1267,24 +1267,24 @@ ErrorHandler:
     ''' </summary>
     Private Function hn_CalculateUplinks(ByVal PathStr As String) As String
         On Error GoTo ErrorHandler
-        Dim ArrQ As Boolean
+        Dim RunEnded As Boolean
         Dim ArrTemp As String
-        Dim tempLonaNrg As String
+        Dim NewPath As String
         Dim CurrElem As Short
         Dim ArrUbound As Short
-        Dim tempNrg As Short
-        Dim tempLoNrg As Short
+        Dim UplinkCount As Short
+        Dim UplinkRun As Short
         With hn_FileStrObject(PathStr)
-            Dim HeaterArr() As String = Split(.PathNoDrive, "\")
+            Dim PathParts() As String = Split(.PathNoDrive, "\")
             ' PathNoDrive always ends with "\", so the last element of the split is empty. That
             ' empty element produces the "\" between the folder and FBasename.
-            For CurrElem = LBound(HeaterArr) To UBound(HeaterArr)
-                If HeaterArr(CurrElem) = ".." Then tempNrg = tempNrg + 1
+            For CurrElem = LBound(PathParts) To UBound(PathParts)
+                If PathParts(CurrElem) = ".." Then UplinkCount = UplinkCount + 1
             Next
-            ArrUbound = UBound(HeaterArr)
-            If tempNrg > 0 Then
-                If HeaterArr(0) = ".." Then GoTo BadExit
-                If (tempNrg * 2) > ArrUbound Then GoTo BadExit
+            ArrUbound = UBound(PathParts)
+            If UplinkCount > 0 Then
+                If PathParts(0) = ".." Then GoTo BadExit
+                If (UplinkCount * 2) > ArrUbound Then GoTo BadExit
                 CurrElem = ArrUbound
                 ' Walks from the last segment to the first. A run of n ".." skips itself and the n
                 ' segments before it, and each kept segment is prepended to the result.
@@ -1295,21 +1295,21 @@ ErrorHandler:
                         Next
                         GoTo BadExit
                     End If
-                    tempLoNrg = 0
-                    ArrQ = False
+                    UplinkRun = 0
+                    RunEnded = False
                     Do
-                        If HeaterArr(CurrElem - tempLoNrg) = ".." Then
-                            tempLoNrg = tempLoNrg + 1
+                        If PathParts(CurrElem - UplinkRun) = ".." Then
+                            UplinkRun = UplinkRun + 1
                         Else
-                            ArrQ = True
+                            RunEnded = True
                         End If
-                    Loop Until ArrQ = True
-                    CurrElem = CurrElem - (2 * tempLoNrg)
+                    Loop Until RunEnded = True
+                    CurrElem = CurrElem - (2 * UplinkRun)
                     If CurrElem > -1 Then
-                        If HeaterArr(CurrElem) = ".." Then
+                        If PathParts(CurrElem) = ".." Then
                             'do nothing..
                         Else
-                            tempLonaNrg = "\" & HeaterArr(CurrElem) & tempLonaNrg
+                            NewPath = "\" & PathParts(CurrElem) & NewPath
                             CurrElem = CurrElem - 1
                         End If
                     End If
@@ -1318,12 +1318,12 @@ ErrorHandler:
                 ' Without "..", PathNoDrive is used as it is. A lone "\" (a file in the drive
                 ' root) is not doubled, so "C:\file.txt" stays "C:\file.txt".
                 If Len(.PathNoDrive) > 1 Then
-                    tempLonaNrg = "\" & .PathNoDrive
+                    NewPath = "\" & .PathNoDrive
                 Else
-                    tempLonaNrg = .PathNoDrive
+                    NewPath = .PathNoDrive
                 End If
             End If
-            hn_CalculateUplinks = .Drive & tempLonaNrg & .FBasename
+            hn_CalculateUplinks = .Drive & NewPath & .FBasename
         End With
 ExitFunction:
         Exit Function
@@ -1553,24 +1553,24 @@ ErrorHandler:
     ''' </summary>
     Private Function Shell2hWnd(ByVal sFilename As String, Optional ByVal mode As AppWinStyle = AppWinStyle.Hide) As Integer
         ' Funktionsweise: Wie das normale "Shell", jedoch wird gleich das Windows-Handle zurückgegeben.
-        Dim hWndTemp As Integer
-        Dim Prozessloch As Integer
+        Dim ShellProcessID As Integer
+        Dim WindowProcessID As Integer
         Dim buf As String
         Dim hWnd As Integer
         Dim WinText As String
         On Error GoTo ErrorHandler
         If Not hn_FileExists(sFilename) Then Exit Function
 
-        hWndTemp = Shell(sFilename, mode, False, -1)  ' Programm starten
-        If hWndTemp = 0 Then Exit Function
+        ShellProcessID = Shell(sFilename, mode, False, -1)  ' Programm starten
+        If ShellProcessID = 0 Then Exit Function
         WinText = vbNullString
         buf = vbNullString
 
         hWnd = FindWindow(WinText, buf) 'Handle des ersten Fensters holen
         Do Until hWnd = 0
             If GetParent(hWnd) = 0 Then      'nur Hauptfenster
-                GetWindowThreadProcessId(hWnd, Prozessloch)
-                If Prozessloch = hWndTemp Then    'gehört das Fenster zum gestarteten Prozeß?
+                GetWindowThreadProcessId(hWnd, WindowProcessID)
+                If WindowProcessID = ShellProcessID Then    'gehört das Fenster zum gestarteten Prozeß?
                     Shell2hWnd = hWnd
                     Exit Do
                 End If
@@ -1592,7 +1592,7 @@ ErrorHandler:
         Dim Handle As Integer
         Dim wFound As Boolean
         Dim uProcess As PROCESSENTRY32
-        Dim Prozessloch As Integer
+        Dim WindowProcessID As Integer
         Dim buf As String
         Dim hWnd As Integer
         Dim ReturnValue As Integer
@@ -1622,8 +1622,8 @@ ErrorHandler:
                                 hWnd = FindWindow(WinText, buf) 'Handle des ersten Fensters holen
                                 Do Until hWnd = 0
                                     If GetParent(hWnd) = 0 Then  'nur Hauptfenster
-                                        GetWindowThreadProcessId(hWnd, Prozessloch)
-                                        If Prozessloch = .th32ProcessID Then    'gehört das Fenster zum gesuchten Prozeß?
+                                        GetWindowThreadProcessId(hWnd, WindowProcessID)
+                                        If WindowProcessID = .th32ProcessID Then    'gehört das Fenster zum gesuchten Prozeß?
                                             ReturnValue = hWnd
                                             GoTo CloseSnapshot
                                         End If

@@ -337,21 +337,21 @@ Public Class frm_music
             Call JS_DMC1.dmc_symbol(initbuffer3, 0, DMC1.lcd_symbols.Left_CUE_symbol, DMC1.symbol_Action.sOff)
         End If
         dmc1_output.Write(initbuffer3)
-        Dim asd As Integer
+        Dim remainingseconds As Integer
 
 
         ' Remaining whole seconds. Track length is multiplied by 1000 to match the track time,
         ' which is in milliseconds. The Integer assignment rounds, e.g. length 200 and time 45300
         ' give 154700 / 1000 = 154.7, shown as 155.
-        asd = Int(winamp1.JS_getTrackLength * 1000 - winamp1.JS_getTrackTime) / 1000
-        Label1.Text = Label1.Text & " | " & asd
+        remainingseconds = Int(winamp1.JS_getTrackLength * 1000 - winamp1.JS_getTrackTime) / 1000
+        Label1.Text = Label1.Text & " | " & remainingseconds
 
         ' Three digits fit the BPM field, e.g. 7 is sent as "007". At 1000 seconds or more the
         ' lines pattern is sent instead of digits.
-        If asd < 1000 Then
-            Call JS_DMC1.dmc1_BPM(asd.ToString.PadLeft(3, "0"), DMC1.lcdside.left, dmc1_output)
+        If remainingseconds < 1000 Then
+            Call JS_DMC1.dmc1_BPM(remainingseconds.ToString.PadLeft(3, "0"), DMC1.lcdside.left, dmc1_output)
         Else
-            Call JS_DMC1.dmc1_BPM_lines(asd.ToString.PadLeft(3, "0"), DMC1.lcdside.left, dmc1_output)
+            Call JS_DMC1.dmc1_BPM_lines(remainingseconds.ToString.PadLeft(3, "0"), DMC1.lcdside.left, dmc1_output)
         End If
         Dim percentagetime As Long
         ' Elapsed share as a whole percent, e.g. 45300 / 200000 * 100 = 22.65, which the Long
@@ -408,13 +408,13 @@ Public Class frm_music
         dmc1_output.Write(initbuffer3)
 
 
-        asd = Int(winamp2.JS_getTrackLength * 1000 - winamp2.JS_getTrackTime) / 1000
-        Label1.Text = Label1.Text & " | " & asd
+        remainingseconds = Int(winamp2.JS_getTrackLength * 1000 - winamp2.JS_getTrackTime) / 1000
+        Label1.Text = Label1.Text & " | " & remainingseconds
 
-        If asd < 1000 Then
-            Call JS_DMC1.dmc1_BPM(asd.ToString.PadLeft(3, "0"), DMC1.lcdside.right, dmc1_output)
+        If remainingseconds < 1000 Then
+            Call JS_DMC1.dmc1_BPM(remainingseconds.ToString.PadLeft(3, "0"), DMC1.lcdside.right, dmc1_output)
         Else
-            Call JS_DMC1.dmc1_BPM_lines(asd.ToString.PadLeft(3, "0"), DMC1.lcdside.right, dmc1_output)
+            Call JS_DMC1.dmc1_BPM_lines(remainingseconds.ToString.PadLeft(3, "0"), DMC1.lcdside.right, dmc1_output)
         End If
         percentagetime = (winamp2.JS_getTrackTime / (winamp2.JS_getTrackLength * 1000)) * 100
         Call JS_DMC1.dmc1_Percent_Bar(percentagetime, DMC1.lcdside.right, dmc1_output)
@@ -505,7 +505,7 @@ interface_error:
         dmc1_output.Write(temp2)
     End Sub
 
-    Private Sub moRS232_CommEvent(ByVal source As Rs232, ByVal Mask As Rs232.EventMasks) Handles dmc1_output.CommEvent
+    Private Sub dmc1_output_CommEvent(ByVal source As Rs232, ByVal Mask As Rs232.EventMasks) Handles dmc1_output.CommEvent
         On Error GoTo ErrHandler
 
         If (Mask And Rs232.EventMasks.evRXChar) > 0 Then
@@ -592,15 +592,15 @@ ErrHandler:
             End If
             'update volume
             Dim temparray6(6) As Byte
-            Dim tempyou As Byte
-            Dim tempyou2 As Byte
-            CONV_volume(winamp1.get_INFO(15), tempyou, tempyou2)
-            JS_DMC1.dmc_digit(temparray6, 0, DMC1.lcdside.left, DMC1.lcd_digitplace._1, tempyou)
-            JS_DMC1.dmc_digit(temparray6, 3, DMC1.lcdside.left, DMC1.lcd_digitplace._2, tempyou2)
+            Dim voldigit1 As Byte
+            Dim voldigit2 As Byte
+            CONV_volume(winamp1.get_INFO(15), voldigit1, voldigit2)
+            JS_DMC1.dmc_digit(temparray6, 0, DMC1.lcdside.left, DMC1.lcd_digitplace._1, voldigit1)
+            JS_DMC1.dmc_digit(temparray6, 3, DMC1.lcdside.left, DMC1.lcd_digitplace._2, voldigit2)
             dmc1_output.Write(temparray6)
-            Call CONV_volume(winamp2.get_INFO(15), tempyou, tempyou2)
-            JS_DMC1.dmc_digit(temparray6, 0, DMC1.lcdside.right, DMC1.lcd_digitplace._1, tempyou)
-            JS_DMC1.dmc_digit(temparray6, 3, DMC1.lcdside.right, DMC1.lcd_digitplace._2, tempyou2)
+            Call CONV_volume(winamp2.get_INFO(15), voldigit1, voldigit2)
+            JS_DMC1.dmc_digit(temparray6, 0, DMC1.lcdside.right, DMC1.lcd_digitplace._1, voldigit1)
+            JS_DMC1.dmc_digit(temparray6, 3, DMC1.lcdside.right, DMC1.lcd_digitplace._2, voldigit2)
             dmc1_output.Write(temparray6)
         End If
 
