@@ -33,7 +33,7 @@ Public Class DMX_Data
     'Artnet
     Public ReadOnly ARTNETNODES As New ArrayList
     Private DMX_autosend As Boolean
-    Private DMX_ARNTNETTX_enabled As Boolean
+    Private DMX_ARTNETTX_enabled As Boolean
 
 
     'Dmx OUTPUTS
@@ -280,7 +280,7 @@ L0:
             DMX_Writelock1 = True
             TX_DMX()
 
-            If DMX_ARNTNETTX_enabled Then
+            If DMX_ARTNETTX_enabled Then
 
                 Dim i As Short
                 For i = 0 To ARTNETNODES.Count - 1
@@ -421,14 +421,14 @@ L0:
     Public Function GET_DMX_autosend() As Boolean
         Return DMX_autosend
     End Function
-    Public Function GET_DMX_ARNTNETTX_enabled() As Boolean
-        Return DMX_ARNTNETTX_enabled
+    Public Function GET_DMX_ARTNETTX_enabled() As Boolean
+        Return DMX_ARTNETTX_enabled
     End Function
     Public Sub Set_DMX_autosend(ByVal val As Boolean)
         DMX_autosend = val
     End Sub
-    Public Sub Set_DMX_ARNTNETTX_enabled(ByVal val As Boolean)
-        DMX_ARNTNETTX_enabled = val
+    Public Sub Set_DMX_ARTNETTX_enabled(ByVal val As Boolean)
+        DMX_ARTNETTX_enabled = val
     End Sub
 
 #End Region

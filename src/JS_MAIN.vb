@@ -352,10 +352,10 @@ Public Class JS_MAIN
     End Sub
     ''' <summary>
     ''' Called each second from Gui_update. Output counts as connected if RS232_device1 is open or
-    ''' GET_DMX_ARNTNETTX_enabled is true; input reflects RS232_device2 only.
+    ''' GET_DMX_ARTNETTX_enabled is true; input reflects RS232_device2 only.
     ''' </summary>
     Public Sub Gui_DMX_Comm_Status_Refresh()
-        If PRINOREN.RS232_device1.IsOpen = True Or PRINOREN.GET_DMX_ARNTNETTX_enabled() = True Then
+        If PRINOREN.RS232_device1.IsOpen = True Or PRINOREN.GET_DMX_ARTNETTX_enabled() = True Then
             FRM_MAIN.Btn_dmxout.BackColor = Color.LightGreen
             FRM_MAIN.Btn_dmxout.ForeColor = Color.Black
         Else
@@ -402,7 +402,7 @@ Public Class JS_MAIN
     ''' </summary>
     Private Sub JS_MAIN_Closing(ByVal sender As System.Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         'allow it, close down all devices
-        If PRINOREN.RS232_device1.IsOpen = True Or PRINOREN.GET_DMX_ARNTNETTX_enabled() = True Then
+        If PRINOREN.RS232_device1.IsOpen = True Or PRINOREN.GET_DMX_ARTNETTX_enabled() = True Then
             e.Cancel = True
             MsgBox("Please Close Output Device Before Exiting.")
             Exit Sub

@@ -50,7 +50,7 @@ Public Class JS_Network
         End Try
     End Sub
 
-    Sub Stop_UpdListener()
+    Sub Stop_UdpListener()
         Try
             UdpClient_Listener_Thread.Abort()
             UdpClient_Listener.Close()
@@ -177,12 +177,12 @@ Public Class JS_Network
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Stop_UpdListener()
+        Stop_UdpListener()
     End Sub
 
     ' The listener ends with its window, and starts again when the window is opened anew.
     Private Sub JS_Network_FormClosed(ByVal sender As Object, ByVal e As FormClosedEventArgs) Handles MyBase.FormClosed
-        Stop_UpdListener()
+        Stop_UdpListener()
     End Sub
 
     Sub SEND_server_PING_ACK(ByVal remoteip As String, ByVal Version As String)

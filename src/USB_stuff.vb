@@ -189,7 +189,7 @@ Public Class USB_Stuff
             Me.Box_USB2.Enabled = True
 
         End If
-        If PRINOREN.GET_DMX_ARNTNETTX_enabled Then
+        If PRINOREN.GET_DMX_ARTNETTX_enabled Then
             Me.Button8.Text = "ART-NET TX is ON"
             Me.Button8.BackColor = Color.LightGreen
         End If
@@ -236,15 +236,15 @@ Public Class USB_Stuff
     End Sub
 
     Private Sub Button8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button8.Click
-        If PRINOREN.GET_DMX_ARNTNETTX_enabled = True Then
-            PRINOREN.Set_DMX_ARNTNETTX_enabled(False)
+        If PRINOREN.GET_DMX_ARTNETTX_enabled = True Then
+            PRINOREN.Set_DMX_ARTNETTX_enabled(False)
             Me.Button8.Text = "ART-NET TX is OFF"
             Me.Button8.BackColor = Color.Red
         Else
 
             ' Turning Art-Net on also forces auto-send on, polls for nodes and sends once. Turning
             ' it off leaves auto-send as it was.
-            PRINOREN.Set_DMX_ARNTNETTX_enabled(True)
+            PRINOREN.Set_DMX_ARTNETTX_enabled(True)
             PRINOREN.Set_DMX_autosend(True)
             Me.Button8.Text = "ART-NET TX is ON"
             Me.Button8.BackColor = Color.LightGreen

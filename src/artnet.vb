@@ -145,7 +145,7 @@ Module artnet
         ' Once more than 20 datagrams are counted, the listener closes instead of rearming.
         ' Start_UdpListenerARTNET resets the count.
         If ARTPoll_listen_counter > 20 Then
-            Stop_UpdListenerARTNET()
+            Stop_UdpListenerARTNET()
         Else
             UdpClient_ListenerARTNET_Thread.Start()
         End If
@@ -169,7 +169,7 @@ Module artnet
     ''' <summary>
     ''' Failures here, including a stop before any start, go only to the console.
     ''' </summary>
-    Public Sub Stop_UpdListenerARTNET()
+    Public Sub Stop_UdpListenerARTNET()
 
         Try
             UdpClient_ListenerARTNET_Thread.Abort()

@@ -24,7 +24,7 @@ Public Class MainWindowTests
         FRM_DMX_OUTPUT = Nothing
         ' The start runs again: its listener takes the place of the first.
         TestProgram.OnUi(Sub()
-                             FRM_Network.Stop_UpdListener()
+                             FRM_Network.Stop_UdpListener()
                              TestProgram.CallPrivate(FRM_MAIN, "Timer1_Tick", FRM_MAIN, EventArgs.Empty)
                          End Sub)
         TestProgram.WaitFor(Function() PRINOREN.Get_ActiveCount() = 100)
@@ -73,9 +73,9 @@ Public Class MainWindowTests
             TestProgram.OnUi(Sub() FRM_MAIN.MenuItem2.PerformClick())
             PRINOREN.RS232_device1.Close()
         End Using
-        PRINOREN.Set_DMX_ARNTNETTX_enabled(True)
+        PRINOREN.Set_DMX_ARTNETTX_enabled(True)
         TestProgram.OnUi(Sub() FRM_MAIN.Close())
-        PRINOREN.Set_DMX_ARNTNETTX_enabled(False)
+        PRINOREN.Set_DMX_ARTNETTX_enabled(False)
         Assert.Equal({"Please Close Output Device Before Exiting.", "Please Close Output Device Before Exiting."}, TestProgram.Said)
         TestProgram.OnUi(Sub() Assert.True(FRM_MAIN.Visible))
     End Sub

@@ -153,7 +153,7 @@ Public Class ArtNetTests
                 Assert.Equal(45, packet(529))
             End Using
         Finally
-            Stop_UpdListenerARTNET()
+            Stop_UdpListenerARTNET()
         End Try
     End Sub
 End Class

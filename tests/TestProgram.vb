@@ -42,8 +42,8 @@ Public Module TestProgram
     Public Sub Shut()
         If FRM_MAIN Is Nothing Then Exit Sub
         FRM_MAIN.Invoke(New MethodInvoker(Sub()
-                                              FRM_Network.Stop_UpdListener()
-                                              Stop_UpdListenerARTNET()
+                                              FRM_Network.Stop_UdpListener()
+                                              Stop_UdpListenerARTNET()
                                               GetType(Form).GetEvent("Closing").RemoveEventHandler(FRM_MAIN, [Delegate].CreateDelegate(GetType(System.ComponentModel.CancelEventHandler), FRM_MAIN, "JS_MAIN_Closing"))
                                               For Each window As Form In Application.OpenForms.Cast(Of Form)().ToArray()
                                                   window.Close()
