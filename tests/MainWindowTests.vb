@@ -1,7 +1,7 @@
 Imports System.IO
 
 ''' <summary>
-''' Jobs of the main window: start, auto-connect, blackout and device buttons, exit, error log,
+''' The main window: start, auto-connect, blackout and device buttons, exit, error log,
 ''' stuck flash, About and the tray menu.
 ''' </summary>
 <Collection("Program")>

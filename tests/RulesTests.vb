@@ -1,5 +1,5 @@
 ''' <summary>
-''' The rules the jobs rest on: output mixing, Enttec frames, the settings parser, cue files and the
+''' Output mixing, Enttec frames, the settings parser, cue files and the
 ''' console conversions.
 ''' </summary>
 <Collection("Program")>
